@@ -1,0 +1,614 @@
+Partial Public NotInheritable Class MainForm
+    Inherits Form
+
+    'FIRST LIST PRINTPAGE
+    Private Sub PrintFirstListViewPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles ReportDocument.PrintPage
+
+        Dim list As ListView = TableList
+        Dim mode As Integer = 1
+        Dim itemFont As New Font(StringLookup.GetString("~MV^S"), 10)
+        Dim headerFont As New Font(StringLookup.GetString("~MV^S"), 12, FontStyle.Bold)
+        Dim titleFont As New Font(StringLookup.GetString("~MV^S"), 15, FontStyle.Bold)
+        Dim footerFont As New Font(StringLookup.GetString("~MV^S"), 9)
+
+        Dim startColumn As Integer = 0
+
+        Dim x As Single = e.MarginBounds.Left
+        Dim y As Single = e.MarginBounds.Top
+        Dim cellText As String = StringLookup.GetString("")
+        Dim linesPerRow As Integer = 3
+        Dim overflowWidth As Single = 0
+        Dim lineHeight As Single = itemFont.GetHeight(e.Graphics)
+        Dim rowsPerPage As Integer = 25
+
+        _firstPageNumber += 1
+
+        'FIRST PRINTED PAGE
+        If _firstOverflowCount < 1 Then
+            _firstSubItemStart = 0
+            _firstPageY = e.MarginBounds.Top
+            _firstContinuedCount = 0
+            _firstPageCount += 1
+        Else     '---GET Y AND X FROM LAST PAGE
+            _firstRowIndex = _firstLastRow
+            _firstOverflowCount = 0
+            y = _firstPageY
+            _firstContinuedCount += 1
+            startColumn = _firstSubItemStart
+        End If
+
+        _firstPageY = y
+        _firstLastRow = _firstRowIndex
+
+        'CALCULATE # OF ROWS PER PRINTED PAGE
+        Select Case mode
+            Case 1
+                If _firstRowIndex < 1 Then
+                    rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString) - 1
+
+                Else
+                    rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString)
+                End If
+            Case 2
+                rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString) - 1
+            Case Else
+                rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString)
+        End Select
+
+        If rowsPerPage < 1 Then
+            rowsPerPage = 1
+        End If
+
+        For _firstRowIndex = _firstRowIndex To _firstRowIndex + rowsPerPage - 1
+            If _firstRowIndex <= list.Items.Count - 1 Then
+                If mode = 1 And _firstRowIndex < 1 Or (mode = 2 And _firstRowIndex = _firstLastRow) Then
+                    For col = startColumn To list.Columns.Count - 1
+                        If list.Columns(col).Width > 4 Then
+                            If x = e.MarginBounds.Left Or (x + list.Columns(col).Width <= e.MarginBounds.Right) Then
+                                cellText = StringLookup.GetString("")
+                                Try
+                                    cellText = list.Columns(col).Text
+                                Catch ex As Exception
+                                End Try
+                                e.Graphics.DrawRectangle(New Pen(Brushes.LightGray, 2), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                If e.Graphics.MeasureString(cellText, headerFont).Width < list.Columns(col).Width Then
+                                    e.Graphics.DrawString(cellText, headerFont, Brushes.DarkGray, x, y)
+                                Else
+                                    Dim candidate As String = StringLookup.GetString("")
+                                    Dim lineText As String = StringLookup.GetString("")
+                                    Dim charIndex As Integer = 0
+                                    Dim measuredWidth As Single = 0
+                                    For lineNumber As Integer = 0 To linesPerRow - 1
+                                        measuredWidth = -1.0
+                                        While measuredWidth <= list.Columns(col).Width
+                                            charIndex += 1
+                                            If charIndex > Len(cellText) Then
+                                                measuredWidth = list.Columns(col).Width + 1
+                                            Else
+                                                candidate = candidate + Mid(cellText, charIndex, 1)
+                                                If e.Graphics.MeasureString(candidate, headerFont).Width <= list.Columns(col).Width Then
+                                                    lineText = candidate
+                                                Else
+                                                    charIndex -= 1
+                                                End If
+                                                measuredWidth = e.Graphics.MeasureString(candidate, headerFont).Width
+                                            End If
+                                        End While
+                                        e.Graphics.DrawString(lineText, headerFont, Brushes.DarkGray, x, y + lineHeight * lineNumber)
+                                        lineText = StringLookup.GetString("")
+                                        candidate = StringLookup.GetString("")
+                                    Next
+                                End If
+                            End If
+                            x += list.Columns(col).Width
+                        End If
+                    Next
+                    y += lineHeight * linesPerRow
+                End If
+                x = e.MarginBounds.Left
+                For col = startColumn To list.Items(_firstRowIndex).SubItems.Count - 1
+                    If list.Columns(col).Width > 4 Then
+                        If e.MarginBounds.Left <> x And x + list.Columns(col).Width > e.MarginBounds.Right Then
+                            If overflowWidth = 0 Then
+                                _firstSubItemStart = col
+                                _firstOverflowCount = _firstOverflowCount + 1
+                                overflowWidth = e.MarginBounds.Left + list.Columns(col).Width
+                            Else
+                                overflowWidth += list.Columns(col).Width
+                            End If
+                            e.HasMorePages = True
+                        End If
+                        If x = e.MarginBounds.Left Or (x + list.Columns(col).Width <= e.MarginBounds.Right) Then
+                            cellText = StringLookup.GetString("")
+                            Try
+                                cellText = list.Items(_firstRowIndex).SubItems(col).Text
+                            Catch ex As Exception
+                            End Try
+                            e.Graphics.DrawRectangle(New Pen(Brushes.LightGray), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                            If e.Graphics.MeasureString(cellText, itemFont).Width < list.Columns(col).Width Then
+                                e.Graphics.DrawString(cellText, itemFont, Brushes.Black, x, y)
+                            Else
+                                Dim candidate As String = StringLookup.GetString("")
+                                Dim lineText As String = StringLookup.GetString("")
+                                Dim charIndex As Integer = 0
+                                Dim measuredWidth As Single = 0
+                                For lineNumber As Integer = 0 To linesPerRow - 1
+                                    measuredWidth = -1.0
+                                    While measuredWidth <= list.Columns(col).Width
+                                        charIndex += 1
+                                        If charIndex > Len(cellText) Then
+                                            measuredWidth = list.Columns(col).Width + 1
+                                        Else
+                                            candidate = candidate + Mid(cellText, charIndex, 1)
+                                            If e.Graphics.MeasureString(candidate, itemFont).Width <= list.Columns(col).Width Then
+                                                lineText = candidate
+                                            Else
+                                                charIndex -= 1
+                                            End If
+                                            measuredWidth = e.Graphics.MeasureString(candidate, itemFont).Width
+                                        End If
+                                    End While
+                                    e.Graphics.DrawString(lineText, itemFont, Brushes.Black, x, y + lineHeight * lineNumber)
+                                    lineText = StringLookup.GetString("")
+                                    candidate = StringLookup.GetString("")
+                                Next
+                            End If
+                        End If
+                        x += list.Columns(col).Width
+                    End If
+                Next
+                y += lineHeight * linesPerRow
+                x = e.MarginBounds.Left
+                e.HasMorePages = True
+            Else
+                If _firstOverflowCount > 0 Then
+                    e.HasMorePages = True
+                End If
+            End If
+        Next
+
+        e.Graphics.DrawLine(Pens.DarkGray, e.MarginBounds.Left, e.MarginBounds.Bottom - lineHeight, e.MarginBounds.Right, e.MarginBounds.Bottom - lineHeight)
+        Dim pageText As String = StringLookup.GetString("") & _firstPageCount
+        If _firstContinuedCount > 0 Then
+            pageText += StringLookup.GetString("") & _firstContinuedCount
+        End If
+        e.Graphics.DrawString(pageText, footerFont, Brushes.DarkGray, e.MarginBounds.Right - e.Graphics.MeasureString(pageText, footerFont).Width, e.MarginBounds.Bottom - lineHeight)
+
+
+        If _firstRowIndex > list.Items.Count - 1 And _firstOverflowCount < 1 Then
+            _firstRowIndex = 0
+            _firstPageNumber = 0
+            _firstPageCount = 0
+            _firstContinuedCount = 0
+            _firstLastRow = 0
+            _firstSubItemStart = 0
+            _firstPageY = e.MarginBounds.Top
+
+            e.HasMorePages = False
+        End If
+
+    End Sub
+
+    'SECOND LIST PRINTPAGE
+    Private Sub PrintSecondListViewPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles SummaryDocument.PrintPage
+
+        Dim list As ListView = ObjectList
+        Dim mode As Integer = 1
+        Dim itemFont As New Font(StringLookup.GetString("~MV^S"), 10)
+        Dim headerFont As New Font(StringLookup.GetString("~MV^S"), 12, FontStyle.Bold)
+        Dim titleFont As New Font(StringLookup.GetString("~MV^S"), 15, FontStyle.Bold)
+        Dim footerFont As New Font(StringLookup.GetString("~MV^S"), 9)
+
+        Dim startColumn As Integer = 0
+        Dim x As Single = e.MarginBounds.Left
+        Dim y As Single = e.MarginBounds.Top
+        Dim cellText As String = StringLookup.GetString("")
+        Dim linesPerRow As Integer = 3
+        Dim overflowWidth As Single = 0
+        Dim lineHeight As Single = itemFont.GetHeight(e.Graphics)
+        Dim rowsPerPage As Integer = 25
+
+        _layoutHeight += 1
+
+        If _layoutSpacingH < 1 Then
+            _layoutSpacingF = 0
+            _scaleFactorY = e.MarginBounds.Top
+            _layoutSpacingB = 0
+            _layoutBottom += 1
+        Else     '---GET Y AND X FROM LAST PAGE
+            _layoutTop = _layoutSpacingD
+            _layoutSpacingH = 0
+            y = _scaleFactorY
+            _layoutSpacingB += 1
+            startColumn = _layoutSpacingF
+        End If
+
+        _scaleFactorY = y
+        _layoutSpacingD = _layoutTop
+
+        Select Case mode
+            Case 1
+                If _layoutTop < 1 Then
+                    rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString) - 1
+                Else
+                    rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString)
+                End If
+            Case 2
+                rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString) - 1
+            Case Else
+                rowsPerPage = Val(Math.Truncate((e.MarginBounds.Height - (y - e.MarginBounds.Top) - lineHeight * 1) / (lineHeight * linesPerRow)).ToString)
+        End Select
+
+        If rowsPerPage < 1 Then
+            rowsPerPage = 1
+        End If
+
+        For _layoutTop = _layoutTop To _layoutTop + rowsPerPage - 1
+            If _layoutTop <= list.Items.Count - 1 Then
+                If mode = 1 And _layoutTop < 1 Or (mode = 2 And _layoutTop = _layoutSpacingD) Then
+                    For col = startColumn To list.Columns.Count - 1
+                        If list.Columns(col).Width > 4 Then
+                            If x = e.MarginBounds.Left Or (x + list.Columns(col).Width <= e.MarginBounds.Right) Then
+                                cellText = StringLookup.GetString("")
+                                Try
+                                    cellText = list.Columns(col).Text
+                                Catch ex As Exception
+                                End Try
+                                e.Graphics.DrawRectangle(New Pen(Brushes.LightGray, 2), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                If e.Graphics.MeasureString(cellText, headerFont).Width < list.Columns(col).Width Then
+                                    e.Graphics.DrawString(cellText, headerFont, Brushes.DarkGray, x, y)
+                                Else
+                                    Dim candidate As String = StringLookup.GetString("")
+                                    Dim lineText As String = StringLookup.GetString("")
+                                    Dim charIndex As Integer = 0
+                                    Dim measuredWidth As Single = 0
+                                    For lineNumber As Integer = 0 To linesPerRow - 1
+                                        measuredWidth = -1.0
+                                        While measuredWidth <= list.Columns(col).Width
+                                            charIndex += 1
+                                            If charIndex > Len(cellText) Then
+                                                measuredWidth = list.Columns(col).Width + 1
+                                            Else
+                                                candidate = candidate + Mid(cellText, charIndex, 1)
+                                                If e.Graphics.MeasureString(candidate, headerFont).Width <= list.Columns(col).Width Then
+                                                    lineText = candidate
+                                                Else
+                                                    charIndex -= 1
+                                                End If
+                                                measuredWidth = e.Graphics.MeasureString(candidate, headerFont).Width
+                                            End If
+                                        End While
+                                        e.Graphics.DrawString(lineText, headerFont, Brushes.DarkGray, x, y + lineHeight * lineNumber)
+                                        lineText = StringLookup.GetString("")
+                                        candidate = StringLookup.GetString("")
+                                    Next
+                                End If
+                            End If
+                            x += list.Columns(col).Width
+                        End If
+                    Next
+                    y += lineHeight * linesPerRow
+                End If
+                x = e.MarginBounds.Left
+                For col = startColumn To list.Items(_layoutTop).SubItems.Count - 1
+                    If list.Columns(col).Width > 4 Then
+                        If e.MarginBounds.Left <> x And x + list.Columns(col).Width > e.MarginBounds.Right Then
+                            If overflowWidth = 0 Then
+                                _layoutSpacingF = col
+                                _layoutSpacingH = _layoutSpacingH + 1
+                                overflowWidth = e.MarginBounds.Left + list.Columns(col).Width
+                            Else
+                                overflowWidth += list.Columns(col).Width
+                            End If
+                            e.HasMorePages = True
+                        End If
+                        If x = e.MarginBounds.Left Or (x + list.Columns(col).Width <= e.MarginBounds.Right) Then
+                            cellText = StringLookup.GetString("")
+                            Try
+                                cellText = list.Items(_layoutTop).SubItems(col).Text
+                            Catch ex As Exception
+                            End Try
+                            e.Graphics.DrawRectangle(New Pen(Brushes.LightGray), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                            If e.Graphics.MeasureString(cellText, itemFont).Width < list.Columns(col).Width Then
+                                e.Graphics.DrawString(cellText, itemFont, Brushes.Black, x, y)
+                            Else
+                                Dim candidate As String = StringLookup.GetString("")
+                                Dim lineText As String = StringLookup.GetString("")
+                                Dim charIndex As Integer = 0
+                                Dim measuredWidth As Single = 0
+                                For lineNumber As Integer = 0 To linesPerRow - 1
+                                    measuredWidth = -1.0
+                                    While measuredWidth <= list.Columns(col).Width
+                                        charIndex += 1
+                                        If charIndex > Len(cellText) Then
+                                            measuredWidth = list.Columns(col).Width + 1
+                                        Else
+                                            candidate = candidate + Mid(cellText, charIndex, 1)
+                                            If e.Graphics.MeasureString(candidate, itemFont).Width <= list.Columns(col).Width Then
+                                                lineText = candidate
+                                            Else
+                                                charIndex -= 1
+                                            End If
+                                            measuredWidth = e.Graphics.MeasureString(candidate, itemFont).Width
+                                        End If
+                                    End While
+                                    e.Graphics.DrawString(lineText, itemFont, Brushes.Black, x, y + lineHeight * lineNumber)
+                                    lineText = StringLookup.GetString("")
+                                    candidate = StringLookup.GetString("")
+                                Next
+                            End If
+                        End If
+                        x += list.Columns(col).Width
+                    End If
+                Next
+                y += lineHeight * linesPerRow
+                x = e.MarginBounds.Left
+                e.HasMorePages = True
+            Else
+                If _layoutSpacingH > 0 Then
+                    e.HasMorePages = True
+                End If
+            End If
+        Next
+
+        e.Graphics.DrawLine(Pens.DarkGray, e.MarginBounds.Left, e.MarginBounds.Bottom - lineHeight, e.MarginBounds.Right, e.MarginBounds.Bottom - lineHeight)
+        Dim pageText As String = StringLookup.GetString("") & _layoutBottom
+        If _layoutSpacingB > 0 Then
+            pageText += StringLookup.GetString("") & _layoutSpacingB
+        End If
+        e.Graphics.DrawString(pageText, footerFont, Brushes.DarkGray, e.MarginBounds.Right - e.Graphics.MeasureString(pageText, footerFont).Width, e.MarginBounds.Bottom - lineHeight)
+
+        If _layoutTop > list.Items.Count - 1 And _layoutSpacingH < 1 Then
+            _layoutTop = 0
+            _layoutHeight = 0
+            _layoutBottom = 0
+            _layoutSpacingB = 0
+            _layoutSpacingD = 0
+            _layoutSpacingF = 0
+            _scaleFactorY = e.MarginBounds.Top
+
+            e.HasMorePages = False
+        End If
+
+    End Sub
+
+    'PRINT BUTTON CLICK
+    Private Sub PrintFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPictureBox.ButtonClick
+
+        Try
+
+            Dim dialog As PrintDialog = PrinterDialog
+
+            dialog.Document = ReportDocument
+
+            If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+                dialog.Document.Print()
+
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`LK^RO^MZ")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+
+    End Sub
+    Private Sub PrintSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintToolStripButton.ButtonClick
+        Try
+
+            Dim dialog As PrintDialog = PrinterDialog
+
+            dialog.Document = SummaryDocument
+
+            If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+                dialog.Document.Print()
+
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`LK^RO^MZ")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+    End Sub
+
+    'PRINT BUTTON MENU ITEM
+    Private Sub PrintSecondDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles PrintAllDatabaseFilesToolStripMenuItem.Click
+        Try
+
+            Dim dialog As PrintDialog = PrinterDialog
+            dialog.Document = SummaryDocument
+
+            If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+                dialog.Document.Print()
+
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`LK^RO^MZ")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+    End Sub
+    Private Sub PreviewSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPreviewAllDatabaseFilesToolStripMenuItem.Click
+        Try
+
+            PreviewDialog.Document = SummaryDocument
+            PreviewDialog.ShowDialog()
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("QZLLJQ^`LK^RO^QKZ`VQLK")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+    End Sub
+    Private Sub PrintFirstDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles PrintAllConnectionFilestoolStripMenuItem.Click
+        Try
+
+            Dim dialog As PrintDialog = PrinterDialog
+            dialog.Document = ReportDocument
+
+            If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+                dialog.Document.Print()
+
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`LK^RO^MZ")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+    End Sub
+    Private Sub PreviewFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPreviewAllConnectionFilesToolStripMenuItem.Click
+        Try
+
+            PreviewDialog.Document = ReportDocument
+            PreviewDialog.ShowDialog()
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("QZLLJQ^`LK^RO^QKZ`VQLK")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+    End Sub
+    Private Sub ShowPageSetup()
+
+        Try
+
+            PageSetup.Document = ReportDocument
+
+            If PageSetup.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                ReportDocument.DefaultPageSettings = PageSetup.PageSettings
+                SummaryDocument.DefaultPageSettings = PageSetup.PageSettings
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(Localizer.GetText(StringLookup.GetString("QZLLJQ^`LK^RO^QKZ`VQLK")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+
+        End Try
+
+    End Sub
+    Private Sub PageSetupButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles PreviewPageToolStripMenuItem.Click
+        ShowPageSetup()
+    End Sub
+    Private Sub PageSetupMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles PageSetupToolStripMenuItem1.Click
+        ShowPageSetup()
+    End Sub
+    Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
+        Close()
+    End Sub
+    Private Sub StartupCheck(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshToolStripMenuItem.Click
+        If AppState._selectedIndex > 0 Then
+            MsgBox(Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(13))) & StringLookup.GetString(ChrW(19) & ChrW(31)) & Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`\PQKVQJ^MZ")) & StringLookup.GetString(ChrW(17)) & Environment.NewLine & Environment.NewLine & Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(12))) & StringLookup.GetString(ChrW(31)) & Localizer.GetText(StringLookup.GetString("MV^IIV^MZ`OMPXM^RR^")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
+        Else
+            Dim confirmed As Boolean = AppState.CheckStartup(Location, CType(Size, Point))
+            If confirmed = True Then
+
+                LoadEntries()
+                InitializeView()
+                UpdateSelectionState()
+            End If
+        End If
+
+    End Sub
+
+    Private Sub ListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles EntryListView.MouseUp
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            SettingsMenuItem.Enabled = DeleteButton.Enabled
+            ImportMenuItem.Enabled = EditButton.Enabled
+            ExitMenuItem.Enabled = NextButton.Enabled
+            UndoMenuItem.Enabled = CopyButton.Enabled
+            ViewMenuItem.Enabled = RefreshButton.Enabled
+            ZoomMenuItem.Enabled = ExportButton.Enabled
+            RowContextMenu.Show(Control.MousePosition)
+        End If
+    End Sub
+    Private Sub ExecuteFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click
+        RemoveEntry()
+    End Sub
+    Private Sub ExecuteSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click
+        EditEntry()
+    End Sub
+    Private Sub ExecuteThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click
+        MoveToNextEntry()
+    End Sub
+    Private Sub ExecuteFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click
+        CopyEntry()
+    End Sub
+    Private Sub ExecuteFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click
+        RelocateEntry()
+    End Sub
+    Private Sub ExecuteSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click
+        RemoveRelatedEntry()
+    End Sub
+    Private Sub ShowContextMenuOne(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TableList.MouseUp
+        If e.Button = Windows.Forms.MouseButtons.Right And ImportButton.Enabled Then
+            SortMenuItem.Enabled = ImportButton.Enabled
+            GroupMenuItem.Enabled = PrintButton.Enabled
+            ColumnMenuItem.Enabled = HelpButton.Enabled
+            ListContextMenu.Show(Control.MousePosition)
+        End If
+    End Sub
+    Private Sub ShowContextMenuTwo(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ObjectList.MouseUp
+        If e.Button = Windows.Forms.MouseButtons.Right And PreviewButton.Enabled Then
+            FilterMenuItem.Enabled = PreviewButton.Enabled
+            ShowMenuItem.Enabled = SettingsButton.Enabled
+            HideMenuItem.Enabled = CloseButton.Enabled
+            ExpandMenuItem.Enabled = ZoomButton.Enabled
+            TreeContextMenu.Show(Control.MousePosition)
+        End If
+    End Sub
+    Private Sub ExecuteSeventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click
+        ImportEntry()
+    End Sub
+    Private Sub ExecuteEighthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click
+        UpdateSelectedEntry()
+    End Sub
+    Private Sub ExecuteNinthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click
+        ShowEntryInfo()
+    End Sub
+    Private Sub ExecuteTenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click
+        InsertRecord()
+    End Sub
+    Private Sub ExecuteEleventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click
+        DeleteRecord()
+    End Sub
+    Private Sub ExecuteTwelfthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click
+        CloseRecord()
+    End Sub
+    Private Sub ExecuteThirteenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click
+        CreateRecord()
+    End Sub
+
+    Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles AboutToolStripMenuItem.Click
+
+        Dim dialog As New AboutForm2
+
+        dialog.ShowDialog()
+        dialog.Focus()
+
+    End Sub
+
+    Private Sub SelectModeFirst(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem.Click
+        AppState._searchFilter = StringLookup.GetString("ZQX")
+        RefreshFilteredList()
+    End Sub
+    Private Sub SelectModeSecond(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem1.Click
+        AppState._searchFilter = StringLookup.GetString("ZLO")
+        RefreshFilteredList()
+    End Sub
+    Private Sub SelectModeThird(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem2.Click
+        AppState._searchFilter = StringLookup.GetString("VK^")
+        RefreshFilteredList()
+    End Sub
+
+
+    Shared Sub New()
+        AssemblyResolver.Initialize()
+    End Sub
+End Class
