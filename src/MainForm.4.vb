@@ -373,7 +373,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'PRINT BUTTON CLICK
-    Private Sub PrintFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPictureBox.ButtonClick
+    Private Sub PrintFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles ViewSplitButton.ButtonClick
 
         Try
 
@@ -394,7 +394,7 @@ Partial Public NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub PrintSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintToolStripButton.ButtonClick
+    Private Sub PrintSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles ExportSplitButton.ButtonClick
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -415,7 +415,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'PRINT BUTTON MENU ITEM
-    Private Sub PrintSecondDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles PrintAllDatabaseFilesToolStripMenuItem.Click
+    Private Sub PrintSecondDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles ExportMenuItem.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -433,7 +433,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PreviewSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPreviewAllDatabaseFilesToolStripMenuItem.Click
+    Private Sub PreviewSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem.Click
         Try
 
             PreviewDialog.Document = SummaryDocument
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PrintFirstDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles PrintAllConnectionFilestoolStripMenuItem.Click
+    Private Sub PrintFirstDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles AboutMenuItem2.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -463,7 +463,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PreviewFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles PrintPreviewAllConnectionFilesToolStripMenuItem.Click
+    Private Sub PreviewFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles QuitMenuItem.Click
         Try
 
             PreviewDialog.Document = ReportDocument
@@ -493,16 +493,16 @@ Partial Public NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub PageSetupButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles PreviewPageToolStripMenuItem.Click
+    Private Sub PageSetupButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem.Click
         ShowPageSetup()
     End Sub
-    Private Sub PageSetupMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles PageSetupToolStripMenuItem1.Click
+    Private Sub PageSetupMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem2.Click
         ShowPageSetup()
     End Sub
-    Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolsMenuItem.Click
         Close()
     End Sub
-    Private Sub StartupCheck(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshToolStripMenuItem.Click
+    Private Sub StartupCheck(ByVal sender As Object, ByVal e As EventArgs) Handles CollapseMenuItem.Click
         If AppState._selectedIndex > 0 Then
             MsgBox(Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(13))) & StringLookup.GetString(ChrW(19) & ChrW(31)) & Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`\PQKVQJ^MZ")) & StringLookup.GetString(ChrW(17)) & Environment.NewLine & Environment.NewLine & Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(12))) & StringLookup.GetString(ChrW(31)) & Localizer.GetText(StringLookup.GetString("MV^IIV^MZ`OMPXM^RR^")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
         Else
@@ -517,7 +517,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles EntryListView.MouseUp
+    Private Sub ListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ResultList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             SettingsMenuItem.Enabled = DeleteButton.Enabled
             ImportMenuItem.Enabled = EditButton.Enabled
@@ -585,7 +585,7 @@ Partial Public NotInheritable Class MainForm
         CreateRecord()
     End Sub
 
-    Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles AboutToolStripMenuItem.Click
+    Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem2.Click
 
         Dim dialog As New AboutForm2
 
@@ -594,15 +594,15 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub SelectModeFirst(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem.Click
+    Private Sub SelectModeFirst(ByVal sender As Object, ByVal e As EventArgs) Handles LockMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("ZQX")
         RefreshFilteredList()
     End Sub
-    Private Sub SelectModeSecond(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem1.Click
+    Private Sub SelectModeSecond(ByVal sender As Object, ByVal e As EventArgs) Handles UnlockMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("ZLO")
         RefreshFilteredList()
     End Sub
-    Private Sub SelectModeThird(ByVal sender As Object, ByVal e As EventArgs) Handles OutputSelectedItemsToolStripMenuItem2.Click
+    Private Sub SelectModeThird(ByVal sender As Object, ByVal e As EventArgs) Handles ReloadMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("VK^")
         RefreshFilteredList()
     End Sub

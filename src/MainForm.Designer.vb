@@ -63,4 +63,190 @@ Partial NotInheritable Class MainForm
     Friend WithEvents MenuSeparatorTwo As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents QuitMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuSeparatorThree As System.Windows.Forms.ToolStripSeparator
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.MainMenu = New System.Windows.Forms.MenuStrip()
+        Me.ExportMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CollapseMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExportSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PasteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LockMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UnlockMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReloadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHost = New System.Windows.Forms.ToolStripContainer()
+        Me.ContextToolbar = New System.Windows.Forms.ToolStrip()
+        Me.DeleteButton = New System.Windows.Forms.ToolStripButton()
+        Me.EditButton = New System.Windows.Forms.ToolStripButton()
+        Me.NextButton = New System.Windows.Forms.ToolStripButton()
+        Me.CopyButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
+        Me.RefreshButton = New System.Windows.Forms.ToolStripButton()
+        Me.ExportButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorFive = New System.Windows.Forms.ToolStripSeparator()
+        Me.ViewSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.AboutMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
+        Me.QuitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
+        Me.OpenMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StatusToolbar = New System.Windows.Forms.ToolStrip()
+        Me.StatusMessageLabel = New System.Windows.Forms.ToolStripLabel()
+        Me.SaveButton = New System.Windows.Forms.ToolStripButton()
+        Me.UndoButton = New System.Windows.Forms.ToolStripButton()
+        Me.RedoButton = New System.Windows.Forms.ToolStripButton()
+        Me.FindButton = New System.Windows.Forms.ToolStripButton()
+        Me.MainSplitter = New System.Windows.Forms.SplitContainer()
+        Me.ResultList = New System.Windows.Forms.ListView()
+        Me.DetailSplitter = New System.Windows.Forms.SplitContainer()
+        Me.SecondaryToolbar = New System.Windows.Forms.ToolStrip()
+        Me.FilterBox = New System.Windows.Forms.ToolStripTextBox()
+        Me.OpenButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
+        Me.ImportButton = New System.Windows.Forms.ToolStripButton()
+        Me.HelpButton = New System.Windows.Forms.ToolStripButton()
+        Me.PrintButton = New System.Windows.Forms.ToolStripButton()
+        Me.TableList = New System.Windows.Forms.ListView()
+        Me.MainToolbar = New System.Windows.Forms.ToolStrip()
+        Me.ToolbarLabel = New System.Windows.Forms.ToolStripLabel()
+        Me.FilterCombo = New System.Windows.Forms.ToolStripComboBox()
+        Me.SearchBox = New System.Windows.Forms.ToolStripTextBox()
+        Me.AddButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
+        Me.PreviewButton = New System.Windows.Forms.ToolStripButton()
+        Me.SettingsButton = New System.Windows.Forms.ToolStripButton()
+        Me.CloseButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorFour = New System.Windows.Forms.ToolStripSeparator()
+        Me.ZoomButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSeparatorSix = New System.Windows.Forms.ToolStripSeparator()
+        Me.ExportSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarSeparatorSeven = New System.Windows.Forms.ToolStripSeparator()
+        Me.OpenMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
+        Me.HelpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ObjectList = New System.Windows.Forms.ListView()
+        Me.StatusLabel = New System.Windows.Forms.Label()
+        Me.RowContextMenu = New System.Windows.Forms.ContextMenuStrip()
+        Me.SettingsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ImportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SecondSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.ExitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ThirdSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.ViewMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ZoomMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ListContextMenu = New System.Windows.Forms.ContextMenuStrip()
+        Me.SortMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ColumnMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GroupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TreeContextMenu = New System.Windows.Forms.ContextMenuStrip()
+        Me.FilterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ShowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HideMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ViewSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.ExpandMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PageSetup = New System.Windows.Forms.PageSetupDialog()
+        Me.PrinterDialog = New System.Windows.Forms.PrintDialog()
+        Me.PreviewDialog = New System.Windows.Forms.PrintPreviewDialog()
+        Me.ReportDocument = New System.Drawing.Printing.PrintDocument()
+        Me.SummaryDocument = New System.Drawing.Printing.PrintDocument()
+        Me.SuspendLayout()
+        '
+        'MainMenu: File, Tools > Options > languages, Help
+        '
+        Me.ExportMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CollapseMenuItem, Me.ExportSeparator, Me.ToolsMenuItem})
+        Me.PasteMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LockMenuItem, Me.UnlockMenuItem, Me.ReloadMenuItem})
+        Me.PrintMenuItem.DropDownItems.Add(Me.PasteMenuItem)
+        Me.AboutMenuItem.DropDownItems.Add(Me.HelpMenuItem2)
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportMenuItem2, Me.PrintMenuItem, Me.AboutMenuItem})
+        '
+        'ContextToolbar: the tables toolstrip
+        '
+        Me.ViewSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutMenuItem2, Me.MenuSeparatorTwo, Me.QuitMenuItem, Me.MenuSeparatorThree, Me.OpenMenuItem2})
+        Me.ContextToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DeleteButton, Me.EditButton, Me.NextButton, Me.CopyButton, Me.ToolbarSeparatorTwo, Me.RefreshButton, Me.ExportButton, Me.ToolbarSeparatorFive, Me.ViewSplitButton})
+        '
+        'StatusToolbar: the view toolstrip
+        '
+        Me.StatusToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusMessageLabel, Me.SaveButton, Me.UndoButton, Me.RedoButton, Me.FindButton})
+        Me.StatusToolbar.Location = New System.Drawing.Point(760, 0)
+        Me.ToolStripHost.TopToolStripPanel.Controls.Add(Me.StatusToolbar)
+        Me.ContextToolbar.Location = New System.Drawing.Point(3, 0)
+        Me.ToolStripHost.TopToolStripPanel.Controls.Add(Me.ContextToolbar)
+        Me.ToolStripHost.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ToolStripHost.Size = New System.Drawing.Size(1200, 676)
+        '
+        'ResultList: the tables list in three groups
+        '
+        Me.ResultList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ResultList.View = System.Windows.Forms.View.Details
+        Me.ResultList.FullRowSelect = True
+        Me.ResultList.MultiSelect = False
+        Me.ResultList.HideSelection = False
+        Me.ResultList.Groups.AddRange(New System.Windows.Forms.ListViewGroup() {New System.Windows.Forms.ListViewGroup(), New System.Windows.Forms.ListViewGroup(), New System.Windows.Forms.ListViewGroup()})
+        Me.MainSplitter.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MainSplitter.Size = New System.Drawing.Size(1200, 625)
+        Me.MainSplitter.SplitterDistance = 250
+        Me.MainSplitter.Panel1.Controls.Add(Me.ResultList)
+        Me.MainSplitter.Panel2.Controls.Add(Me.DetailSplitter)
+        Me.ToolStripHost.ContentPanel.Controls.Add(Me.MainSplitter)
+        '
+        'SecondaryToolbar and TableList: the records of the chosen table
+        '
+        Me.SecondaryToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FilterBox, Me.OpenButton, Me.ToolbarSeparatorOne, Me.ImportButton, Me.HelpButton, Me.PrintButton})
+        Me.TableList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableList.View = System.Windows.Forms.View.Details
+        Me.TableList.FullRowSelect = True
+        Me.TableList.MultiSelect = False
+        Me.TableList.HideSelection = False
+        Me.DetailSplitter.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DetailSplitter.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.DetailSplitter.Size = New System.Drawing.Size(946, 625)
+        Me.DetailSplitter.SplitterDistance = 300
+        Me.DetailSplitter.Panel1.Controls.Add(Me.TableList)
+        Me.DetailSplitter.Panel1.Controls.Add(Me.SecondaryToolbar)
+        '
+        'MainToolbar, ObjectList and StatusLabel: the records of the related table
+        '
+        Me.FilterCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ExportSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportMenuItem, Me.ToolbarSeparatorSeven, Me.OpenMenuItem, Me.MenuSeparatorOne, Me.HelpMenuItem})
+        Me.MainToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarLabel, Me.FilterCombo, Me.SearchBox, Me.AddButton, Me.ToolbarSeparatorThree, Me.PreviewButton, Me.SettingsButton, Me.CloseButton, Me.ToolbarSeparatorFour, Me.ZoomButton, Me.ToolbarSeparatorSix, Me.ExportSplitButton})
+        Me.ObjectList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ObjectList.View = System.Windows.Forms.View.Details
+        Me.ObjectList.FullRowSelect = True
+        Me.ObjectList.MultiSelect = False
+        Me.ObjectList.HideSelection = False
+        Me.StatusLabel.AutoSize = True
+        Me.StatusLabel.Location = New System.Drawing.Point(20, 60)
+        Me.StatusLabel.Visible = False
+        Me.DetailSplitter.Panel2.Controls.Add(Me.StatusLabel)
+        Me.DetailSplitter.Panel2.Controls.Add(Me.ObjectList)
+        Me.DetailSplitter.Panel2.Controls.Add(Me.MainToolbar)
+        '
+        'Nothing is chosen yet
+        '
+        For Each item As System.Windows.Forms.ToolStripItem In New System.Windows.Forms.ToolStripItem() {Me.EditButton, Me.NextButton, Me.CopyButton, Me.RefreshButton, Me.ExportButton, Me.ViewSplitButton, Me.FilterBox, Me.OpenButton, Me.ImportButton, Me.HelpButton, Me.PrintButton, Me.SearchBox, Me.AddButton, Me.PreviewButton, Me.SettingsButton, Me.CloseButton, Me.ZoomButton, Me.ExportSplitButton}
+            item.Enabled = False
+        Next
+        '
+        'The three context menus
+        '
+        Me.RowContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsMenuItem, Me.ImportMenuItem, Me.SecondSeparator, Me.ExitMenuItem, Me.UndoMenuItem, Me.ThirdSeparator, Me.ViewMenuItem, Me.ZoomMenuItem})
+        Me.ListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SortMenuItem, Me.ColumnMenuItem, Me.GroupMenuItem})
+        Me.TreeContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FilterMenuItem, Me.ShowMenuItem, Me.HideMenuItem, Me.ViewSeparator, Me.ExpandMenuItem})
+        '
+        'MainForm
+        '
+        Me.ClientSize = New System.Drawing.Size(1200, 700)
+        Me.Controls.Add(Me.ToolStripHost)
+        Me.Controls.Add(Me.MainMenu)
+        Me.MainMenuStrip = Me.MainMenu
+        Me.Text = "zalroto"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

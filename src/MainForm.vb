@@ -54,7 +54,6 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _viewSmallIconsUButton As ToolStripButton
     Friend WithEvents _viewListButton As ToolStripButton
     Friend WithEvents _imageList32 As ImageList
-    Friend WithEvents _viewSeparator As ToolStripSeparator
     Friend WithEvents _newFieldAndLinkButton As ToolStripButton
     Friend WithEvents _printSeparator As ToolStripSeparator
     Friend WithEvents _printAboveButton As ToolStripSplitButton
@@ -81,17 +80,12 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _pageSetupAboveMenuItem As ToolStripMenuItem
     Friend WithEvents _fileMenuItem As ToolStripMenuItem
     Friend WithEvents _fileSeparator As ToolStripSeparator
-    Friend WithEvents _exitMenuItem As ToolStripMenuItem
-    Friend WithEvents _toolsMenuItem As ToolStripMenuItem
     Friend WithEvents _customizeMenuItem As ToolStripMenuItem
     Friend WithEvents _optionsMenuItem As ToolStripMenuItem
     Friend WithEvents _generalMenuItem As ToolStripMenuItem
     Friend WithEvents _contentsMenuItem As ToolStripMenuItem
     Friend WithEvents _indexMenuItem As ToolStripMenuItem
-    Friend WithEvents _searchMenuItem As ToolStripMenuItem
     Friend WithEvents _helpSeparator As ToolStripSeparator
-    Friend WithEvents _aboutMenuItem As ToolStripMenuItem
-    Friend WithEvents _helpMenuItem As ToolStripMenuItem
     Friend WithEvents _tableContextMenu As ContextMenuStrip
     Friend WithEvents _newTableMenuItem As ToolStripMenuItem
     Friend WithEvents _editTableMenuItem As ToolStripMenuItem
@@ -111,7 +105,6 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _editElementRecordMenuItem As ToolStripMenuItem
     Friend WithEvents _elementMenuSeparator As ToolStripSeparator
     Friend WithEvents _newFieldAndLinkMenuItem As ToolStripMenuItem
-    Friend WithEvents _openMenuItem As ToolStripMenuItem
     Friend WithEvents _englishMenuItem As ToolStripMenuItem
     Friend WithEvents _spanishMenuItem As ToolStripMenuItem
     Friend WithEvents _italianMenuItem As ToolStripMenuItem
@@ -162,6 +155,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        RefreshFilteredList()
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -1,0 +1,222 @@
+Imports System.Data.SQLite
+
+Partial Public NotInheritable Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub S_FCtrl(ByVal enable As Boolean)
+        FilterBox.Enabled = enable
+        OpenButton.Enabled = enable
+        SearchBox.Enabled = enable
+        AddButton.Enabled = enable
+    End Sub
+
+    'RELATION SELECTOR: THE ARCHIVE'S OTHER TABLES
+    Private Sub S_CaricaAssegnazioni()
+        FilterCombo.Items.Clear()
+        For Each name As String In AppState.ArchiveTables()
+            If name <> Trim(_currentCode) Then
+                FilterCombo.Items.Add(name)
+            End If
+        Next
+    End Sub
+
+    Private Sub doUpdateJoinList(ByVal filter As Boolean)
+        FillList(TableList, _currentCode, If(filter, FilterBox.Text, ""))
+    End Sub
+
+    Private Sub doUpdateTableViewList(ByVal filter As Boolean)
+        FillList(ObjectList, _currentElementName, If(filter, SearchBox.Text, ""))
+    End Sub
+
+    'THE ROWS OF TABLE THAT HOLD FILTERTEXT, WITH THE TABLE'S COLUMNS
+    Private Sub FillList(ByVal list As ListView, ByVal table As String, ByVal filterText As String)
+        list.Items.Clear()
+        list.Columns.Clear()
+        AppState.OpenConnection()
+        AppState._readCommand.CommandText = "SELECT * FROM [" & Trim(table) & "]"
+        Dim reader As SQLiteDataReader = AppState._readCommand.ExecuteReader()
+        For column As Integer = 0 To reader.FieldCount - 1
+            list.Columns.Add(reader.GetName(column), 100)
+        Next
+        Do While reader.Read()
+            Dim item As New ListViewItem(Convert.ToString(reader(0)))
+            Dim holdsText As Boolean = InStr(item.Text, filterText, CompareMethod.Text) > 0
+            For column As Integer = 1 To reader.FieldCount - 1
+                item.SubItems.Add(Convert.ToString(reader(column)))
+                holdsText = holdsText Or InStr(item.SubItems(column).Text, filterText, CompareMethod.Text) > 0
+            Next
+            If filterText = "" Or holdsText Then
+                list.Items.Add(item)
+            End If
+        Loop
+        reader.Close()
+        AppState.CloseConnection()
+    End Sub
+
+    'NEW TABLE
+    Private Sub RemoveEntry()
+        Dim name As String = Trim(InputBox(Localizer.Translate("Table name"), Localizer.Translate("New table")))
+        If name <> "" Then
+            ChangeTables("CREATE TABLE [" & name & "] (id INTEGER PRIMARY KEY)")
+        End If
+    End Sub
+
+    'EDIT TABLE: A NEW FIELD
+    Private Sub EditEntry()
+        Dim field As String = Trim(InputBox(Localizer.Translate("Field name"), Localizer.Translate("Edit table")))
+        If field <> "" Then
+            ChangeTables("ALTER TABLE [" & Trim(_currentCode) & "] ADD COLUMN [" & field & "]")
+        End If
+    End Sub
+
+    'RENAME TABLE
+    Private Sub MoveToNextEntry()
+        Dim name As String = Trim(InputBox(Localizer.Translate("New name"), Localizer.Translate("Rename table"), Trim(_currentCode)))
+        If name <> "" Then
+            ChangeTables("ALTER TABLE [" & Trim(_currentCode) & "] RENAME TO [" & name & "]")
+        End If
+    End Sub
+
+    'DELETE TABLE
+    Private Sub CopyEntry()
+        If AppState.ConfirmAction(Localizer.Translate("Delete table") & " " & Trim(_currentCode), Me.Location, Me.Size) Then
+            ChangeTables("DROP TABLE [" & Trim(_currentCode) & "]")
+        End If
+    End Sub
+
+    'RUNS A CHANGE OF THE ARCHIVE'S TABLES, THEN RELOADS THE TABLES LIST AS RelocateEntry DOES
+    Private Sub ChangeTables(ByVal sql As String)
+        AppState.OpenConnection()
+        AppState._readCommand.CommandText = sql
+        AppState._readCommand.ExecuteNonQuery()
+        AppState.CloseConnection()
+        Call LoadEntries()
+        Call InitializeView()
+        Call UpdateSelectionState()
+    End Sub
+
+    'NEW RECORD
+    Private Sub ImportEntry()
+        AppState.OpenConnection()
+        AppState._readCommand.CommandText = "INSERT INTO [" & Trim(_currentCode) & "] DEFAULT VALUES"
+        AppState._readCommand.ExecuteNonQuery()
+        Dim newId As Long = AppState._readConnection.LastInsertRowId
+        AppState.CloseConnection()
+        Call doUpdateJoinList(False)
+        SelectRow(TableList, newId)
+        Call ShowEntryInfo()
+    End Sub
+
+    'EDIT RECORD
+    Private Sub ShowEntryInfo()
+        If TableList.SelectedItems.Count = 1 Then
+            EditRow(TableList, _currentCode)
+        End If
+    End Sub
+
+    'EDIT ELEMENT RECORD
+    Private Sub CloseRecord()
+        If ObjectList.SelectedItems.Count = 1 Then
+            EditRow(ObjectList, _currentElementName)
+        End If
+    End Sub
+
+    'ASKS FOR EACH COLUMN AFTER THE FIRST, THEN WRITES THE ROW IN ONE UPDATE
+    Private Sub EditRow(ByVal list As ListView, ByVal table As String)
+        Dim id As Double = Val(list.SelectedItems(0).Text)
+        Dim assignments As New List(Of String)
+        Dim values As New List(Of String)
+        For column As Integer = 1 To list.Columns.Count - 1
+            assignments.Add("[" & list.Columns(column).Text & "] = @p" & column)
+            values.Add(InputBox(list.Columns(column).Text, Localizer.Translate("Edit record"), list.SelectedItems(0).SubItems(column).Text))
+        Next
+        If assignments.Count > 0 Then
+            AppState.OpenConnection()
+            AppState._readCommand.CommandText = "UPDATE [" & Trim(table) & "] SET " & String.Join(", ", assignments) & " WHERE [" & list.Columns(0).Text & "] = @id"
+            For column As Integer = 1 To values.Count
+                AppState._readCommand.Parameters.AddWithValue("@p" & column, values(column - 1))
+            Next
+            AppState._readCommand.Parameters.AddWithValue("@id", id)
+            AppState._readCommand.ExecuteNonQuery()
+            AppState.CloseConnection()
+            FillList(list, table, "")
+            SelectRow(list, id)
+        End If
+    End Sub
+
+    Private Sub SelectRow(ByVal list As ListView, ByVal id As Double)
+        For Each item As ListViewItem In list.Items
+            If Val(item.Text) = id Then
+                item.Selected = True
+                item.Focused = True
+                item.EnsureVisible()
+            End If
+        Next
+    End Sub
+
+    Private Sub RefreshCurrentRecord()
+        Call UpdateSelectionState()
+    End Sub
+
+    'CAPTIONS IN THE CHOSEN LANGUAGE, THEN THE OPEN ARCHIVE AGAIN
+    Private Sub RefreshFilteredList()
+        ExportMenuItem2.Text = Localizer.Translate("File")
+        CollapseMenuItem.Text = Localizer.Translate("Open")
+        ToolsMenuItem.Text = Localizer.Translate("Exit")
+        PrintMenuItem.Text = Localizer.Translate("Tools")
+        PasteMenuItem.Text = Localizer.Translate("Options")
+        LockMenuItem.Text = Localizer.Translate("English")
+        UnlockMenuItem.Text = Localizer.Translate("Spanish")
+        ReloadMenuItem.Text = Localizer.Translate("Italian")
+        AboutMenuItem.Text = Localizer.Translate("Help")
+        HelpMenuItem2.Text = Localizer.Translate("About")
+        DeleteButton.Text = Localizer.Translate("New table")
+        SettingsMenuItem.Text = DeleteButton.Text
+        EditButton.Text = Localizer.Translate("Edit table")
+        ImportMenuItem.Text = EditButton.Text
+        NextButton.Text = Localizer.Translate("Rename table")
+        ExitMenuItem.Text = NextButton.Text
+        CopyButton.Text = Localizer.Translate("Delete table")
+        UndoMenuItem.Text = CopyButton.Text
+        RefreshButton.Text = Localizer.Translate("New table link")
+        ViewMenuItem.Text = RefreshButton.Text
+        ExportButton.Text = Localizer.Translate("Delete table link")
+        ZoomMenuItem.Text = ExportButton.Text
+        ViewSplitButton.Text = Localizer.Translate("Print")
+        ExportSplitButton.Text = ViewSplitButton.Text
+        AboutMenuItem2.Text = Localizer.Translate("Print list")
+        ExportMenuItem.Text = AboutMenuItem2.Text
+        QuitMenuItem.Text = Localizer.Translate("Preview")
+        OpenMenuItem.Text = QuitMenuItem.Text
+        OpenMenuItem2.Text = Localizer.Translate("Page setup")
+        HelpMenuItem.Text = OpenMenuItem2.Text
+        StatusMessageLabel.Text = Localizer.Translate("View")
+        SaveButton.Text = Localizer.Translate("Icons")
+        UndoButton.Text = Localizer.Translate("Small icons (groups)")
+        RedoButton.Text = Localizer.Translate("Small icons")
+        FindButton.Text = Localizer.Translate("List")
+        OpenButton.Text = Localizer.Translate("Filter")
+        AddButton.Text = OpenButton.Text
+        ImportButton.Text = Localizer.Translate("New record")
+        SortMenuItem.Text = ImportButton.Text
+        HelpButton.Text = Localizer.Translate("Edit record")
+        ColumnMenuItem.Text = HelpButton.Text
+        PrintButton.Text = Localizer.Translate("Delete record")
+        GroupMenuItem.Text = PrintButton.Text
+        ToolbarLabel.Text = Localizer.Translate("Relation")
+        PreviewButton.Text = Localizer.Translate("New element link")
+        FilterMenuItem.Text = PreviewButton.Text
+        SettingsButton.Text = Localizer.Translate("Delete element link")
+        ShowMenuItem.Text = SettingsButton.Text
+        CloseButton.Text = Localizer.Translate("Edit element record")
+        HideMenuItem.Text = CloseButton.Text
+        ZoomButton.Text = Localizer.Translate("New field and link")
+        ExpandMenuItem.Text = ZoomButton.Text
+        If AppState._pendingPath <> "" Then
+            Call LoadEntries()
+            Call InitializeView()
+            Call UpdateSelectionState()
+        End If
+    End Sub
+
+End Class
