@@ -14,8 +14,8 @@ Public Class ListViewColumnSorter
         If _order = SortOrder.None Then
             Return 0
         End If
-        Dim first As String = CType(x, ListViewItem).SubItems(_column).Text
-        Dim second As String = CType(y, ListViewItem).SubItems(_column).Text
+        Dim first As String = ColumnText(CType(x, ListViewItem))
+        Dim second As String = ColumnText(CType(y, ListViewItem))
         Dim result As Integer
         If IsNumeric(first) And IsNumeric(second) Then
             result = CDbl(first).CompareTo(CDbl(second))
@@ -26,6 +26,14 @@ Public Class ListViewColumnSorter
             Return -result
         End If
         Return result
+    End Function
+
+    'A ROW WITHOUT THE COLUMN SORTS AS EMPTY TEXT
+    Private Function ColumnText(ByVal item As ListViewItem) As String
+        If _column < item.SubItems.Count Then
+            Return item.SubItems(_column).Text
+        End If
+        Return ""
     End Function
 
 End Class

@@ -274,6 +274,12 @@ Partial Public NotInheritable Class MainForm
                 StatusLabel.Visible = False
         End Select
 
+        If wInsEsclude And wAssPresente Then
+            PreviewButton.Enabled = True
+            ZoomButton.Enabled = True
+            ExportSplitButton.Enabled = True
+        End If
+
     End Sub
 
 End Class

@@ -528,22 +528,22 @@ Partial Public NotInheritable Class MainForm
             RowContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub ExecuteFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click
+    Private Sub ExecuteFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click, DeleteButton.Click
         RemoveEntry()
     End Sub
-    Private Sub ExecuteSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click
+    Private Sub ExecuteSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click, EditButton.Click
         EditEntry()
     End Sub
-    Private Sub ExecuteThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click
+    Private Sub ExecuteThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click, NextButton.Click
         MoveToNextEntry()
     End Sub
-    Private Sub ExecuteFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click
+    Private Sub ExecuteFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, CopyButton.Click
         CopyEntry()
     End Sub
-    Private Sub ExecuteFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click
+    Private Sub ExecuteFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click, RefreshButton.Click
         RelocateEntry()
     End Sub
-    Private Sub ExecuteSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click
+    Private Sub ExecuteSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click, ExportButton.Click
         RemoveRelatedEntry()
     End Sub
     Private Sub ShowContextMenuOne(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TableList.MouseUp
@@ -563,25 +563,25 @@ Partial Public NotInheritable Class MainForm
             TreeContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub ExecuteSeventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click
+    Private Sub ExecuteSeventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click, ImportButton.Click
         ImportEntry()
     End Sub
-    Private Sub ExecuteEighthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click
+    Private Sub ExecuteEighthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click, PrintButton.Click
         UpdateSelectedEntry()
     End Sub
-    Private Sub ExecuteNinthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click
+    Private Sub ExecuteNinthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click, HelpButton.Click
         ShowEntryInfo()
     End Sub
-    Private Sub ExecuteTenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click
+    Private Sub ExecuteTenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click, PreviewButton.Click
         InsertRecord()
     End Sub
-    Private Sub ExecuteEleventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click
+    Private Sub ExecuteEleventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click, SettingsButton.Click
         DeleteRecord()
     End Sub
-    Private Sub ExecuteTwelfthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click
+    Private Sub ExecuteTwelfthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click, CloseButton.Click
         CloseRecord()
     End Sub
-    Private Sub ExecuteThirteenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click
+    Private Sub ExecuteThirteenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click, ZoomButton.Click
         CreateRecord()
     End Sub
 

@@ -219,4 +219,80 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
+    'CHOOSING A TABLE: ITS RECORDS IN THE MAIN LIST
+    Private Sub TablesListSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ResultList.SelectedIndexChanged
+        Call InitializeView()
+        If ResultList.SelectedIndices.Count > 0 Then
+            Call doUpdateJoinList(False)
+            Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+        End If
+        Call UpdateSelectionState()
+    End Sub
+
+    'CHOOSING A RECORD: THE RELATED LIST AGAIN
+    Private Sub MainListSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TableList.SelectedIndexChanged
+        If TableList.SelectedIndices.Count > 0 Then
+            _currentRowIndex = CInt(Val(Trim(TableList.SelectedItems(0).Text)))
+            If Trim(FilterCombo.Text) <> "" Then
+                Call doUpdateTableViewList(False)
+                Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+            End If
+        End If
+        Call UpdateSelectionState()
+    End Sub
+
+    'CHOOSING A RELATION: THE RECORDS OF THE RELATED TABLE
+    Private Sub RelationSelected(ByVal sender As Object, ByVal e As EventArgs) Handles FilterCombo.SelectedIndexChanged
+        If FilterCombo.SelectedIndex > -1 Then
+            _currentElementName = FilterCombo.Text
+            Call doUpdateTableViewList(False)
+            Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+        End If
+        Call UpdateSelectionState()
+    End Sub
+
+    Private Sub RelatedListSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ObjectList.SelectedIndexChanged
+        Call UpdateSelectionState()
+    End Sub
+
+    Private Sub FilterMainList(ByVal sender As Object, ByVal e As EventArgs) Handles OpenButton.Click
+        Call doUpdateJoinList(True)
+        Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+        Call UpdateSelectionState()
+    End Sub
+
+    Private Sub FilterRelatedList(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
+        If Trim(FilterCombo.Text) <> "" Then
+            Call doUpdateTableViewList(True)
+            Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+        End If
+        Call UpdateSelectionState()
+    End Sub
+
+    Private Sub MainListColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles TableList.ColumnClick
+        _primarySortColumn = e.Column
+        _primaryColumnHeader = TableList.Columns(e.Column)
+        Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+    End Sub
+
+    Private Sub RelatedListColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ObjectList.ColumnClick
+        _secondarySortColumn = e.Column
+        _elementsColumnHeader = ObjectList.Columns(e.Column)
+        Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+    End Sub
+
+    'THE FOUR VIEWS OF THE TABLES LIST
+    Private Sub ViewButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click, UndoButton.Click, RedoButton.Click, FindButton.Click
+        Call ClearCheckboxes()
+        CType(sender, ToolStripButton).Checked = True
+        ResultList.ShowGroups = sender IsNot RedoButton
+        If sender Is SaveButton Then
+            ResultList.View = View.LargeIcon
+        ElseIf sender Is FindButton Then
+            ResultList.View = View.List
+        Else
+            ResultList.View = View.SmallIcon
+        End If
+    End Sub
+
 End Class

@@ -2,8 +2,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainWindowShowsMenusToolbarsListsAndGroups()
-        Using form As New MainForm()
-            form.Show()
+        Using form As MainForm = Archive.ShowForm()
             Assert.Equal({"File", "Tools", "Help"}, form.MainMenu.Items.Cast(Of ToolStripItem)().Select(Function(item) item.Text))
             Assert.Equal({"Open", "", "Exit"}, form.ExportMenuItem2.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) item.Text))
             Assert.Equal({"English", "Spanish", "Italian"}, form.PasteMenuItem.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) item.Text))

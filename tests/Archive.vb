@@ -1,0 +1,89 @@
+Imports System.Data.SQLite
+
+'A TEMPORARY ARCHIVE, AND THE TABLES LIST IN THE STATE LoadEntries WOULD LEAVE IT
+Friend Module Archive
+
+    'THE TABLE CODE STARTS WITH THE PREFIX TOKEN OF InitializeView'S FIRST CASE, AS IT STANDS
+    Public Const Prefix As String = "K^^`"
+
+    Public Sub Make(ParamArray statements As String())
+        AppState._pendingPath = IO.Path.GetTempFileName()
+        Run(statements)
+    End Sub
+
+    Public Sub Run(ParamArray statements As String())
+        Using connection As New SQLiteConnection("Data Source=" & AppState._pendingPath)
+            connection.Open()
+            For Each statement As String In statements
+                Using command As New SQLiteCommand(statement, connection)
+                    command.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    Public Function Query(ByVal sql As String) As String
+        Using connection As New SQLiteConnection("Data Source=" & AppState._pendingPath)
+            connection.Open()
+            Using command As New SQLiteCommand(sql, connection)
+                Return Convert.ToString(command.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    'THE MAIN WINDOW AS THE PROGRAM MAKES IT, IN ENGLISH WITH NO ARCHIVE OPEN
+    Public Function ShowForm() As MainForm
+        AppState._pendingPath = ""
+        AppState._searchFilter = ""
+        AppState._isBusy = False
+        Dim form As New MainForm()
+        form.Show()
+        Return form
+    End Function
+
+    'LISTS TABLE CODE AS LoadEntries DOES AND CHOOSES IT
+    Public Sub ChooseTable(ByVal form As MainForm, ByVal code As String)
+        Dim item As ListViewItem = form.ResultList.Items.Add(code)
+        item.SubItems.Add(code)
+        item.SubItems.Add(code)
+        AppState.S_GruppoListView(code, form.ResultList, item.Index)
+        item.Selected = True
+    End Sub
+
+    Public Function Texts(ByVal list As ListView, ByVal column As Integer) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(column).Text).ToArray()
+    End Function
+
+    'ANSWERS EACH MODAL DIALOG THAT OPENS WHILE ACTION RUNS
+    Public Sub Answering(ByVal answer As Action(Of Form), ByVal action As Action)
+        Using timer As New Timer()
+            timer.Interval = 100
+            AddHandler timer.Tick, Sub()
+                                       Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(open) open.Modal)
+                                       If dialog IsNot Nothing Then
+                                           answer(dialog)
+                                       End If
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+    End Sub
+
+    'TYPES TEXT INTO THE DIALOG'S FIRST TEXT BOX OR COMBO BOX AND ACCEPTS IT
+    Public Function Typing(ByVal text As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim box As Control = dialog.Controls.Cast(Of Control)().First(Function(control) TypeOf control Is TextBox OrElse (TypeOf control Is ComboBox AndAlso CType(control, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                   box.Text = text
+                   CType(dialog.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    Public Sub Accept(ByVal dialog As Form)
+        CType(dialog.AcceptButton, Button).PerformClick()
+    End Sub
+
+    Public Sub Cancel(ByVal dialog As Form)
+        dialog.Close()
+    End Sub
+
+End Module
