@@ -5,6 +5,8 @@ Friend Module Archive
 
     'THE TABLE CODE STARTS WITH THE PREFIX TOKEN OF InitializeView'S FIRST CASE, AS IT STANDS
     Public Const Prefix As String = "K^^`"
+    Public Const First As String = Prefix & "1"
+    Public Const Second As String = Prefix & "2"
 
     Public Sub Make(ParamArray statements As String())
         AppState._pendingPath = IO.Path.GetTempFileName()
@@ -41,6 +43,17 @@ Friend Module Archive
         Return form
     End Function
 
+    'TWO TABLES, THE FIRST CHOSEN IN THE TABLES LIST
+    Public Function TwoTables() As MainForm
+        Dim form As MainForm = ShowForm()
+        Make("CREATE TABLE [" & First & "] (id INTEGER PRIMARY KEY, name TEXT)",
+             "INSERT INTO [" & First & "] VALUES (2, 'b'), (10, 'a'), (1, 'C')",
+             "CREATE TABLE [" & Second & "] (id INTEGER PRIMARY KEY, title TEXT)",
+             "INSERT INTO [" & Second & "] VALUES (7, 'Seven'), (8, 'eight')")
+        ChooseTable(form, First)
+        Return form
+    End Function
+
     'LISTS TABLE CODE AS LoadEntries DOES AND CHOOSES IT
     Public Sub ChooseTable(ByVal form As MainForm, ByVal code As String)
         Dim item As ListViewItem = form.ResultList.Items.Add(code)
@@ -54,19 +67,28 @@ Friend Module Archive
         Return list.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(column).Text).ToArray()
     End Function
 
-    'ANSWERS EACH MODAL DIALOG THAT OPENS WHILE ACTION RUNS
+    'ANSWERS EACH MODAL DIALOG THAT OPENS WHILE ACTION RUNS; A FAILED ANSWER CLOSES THE DIALOG AND FAILS THE TEST
     Public Sub Answering(ByVal answer As Action(Of Form), ByVal action As Action)
+        Dim failure As Exception = Nothing
         Using timer As New Timer()
             timer.Interval = 100
             AddHandler timer.Tick, Sub()
                                        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(open) open.Modal)
-                                       If dialog IsNot Nothing Then
-                                           answer(dialog)
-                                       End If
+                                       Try
+                                           If dialog IsNot Nothing Then
+                                               answer(dialog)
+                                           End If
+                                       Catch ex As Exception
+                                           failure = ex
+                                           dialog.Close()
+                                       End Try
                                    End Sub
             timer.Start()
             action()
         End Using
+        If failure IsNot Nothing Then
+            Throw New InvalidOperationException("A dialog could not be answered", failure)
+        End If
     End Sub
 
     'TYPES TEXT INTO THE DIALOG'S FIRST TEXT BOX OR COMBO BOX AND ACCEPTS IT

@@ -3,20 +3,6 @@ Imports System.Reflection
 
 Public Class MainWindowTests
 
-    Private Const First As String = Archive.Prefix & "1"
-    Private Const Second As String = Archive.Prefix & "2"
-
-    'TWO TABLES, THE FIRST CHOSEN IN THE TABLES LIST
-    Private Function TwoTables() As MainForm
-        Dim form As MainForm = Archive.ShowForm()
-        Archive.Make("CREATE TABLE [" & First & "] (id INTEGER PRIMARY KEY, name TEXT)",
-                     "INSERT INTO [" & First & "] VALUES (2, 'b'), (10, 'a'), (1, 'C')",
-                     "CREATE TABLE [" & Second & "] (id INTEGER PRIMARY KEY, title TEXT)",
-                     "INSERT INTO [" & Second & "] VALUES (7, 'Seven'), (8, 'eight')")
-        Archive.ChooseTable(form, First)
-        Return form
-    End Function
-
     <Fact>
     Public Sub LanguageItemsSwitchTheCaptions()
         Using form As MainForm = Archive.ShowForm()
@@ -47,7 +33,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ColumnClickSortsNumbersAsNumbersAndTextWithoutCase()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             Dim click As MethodInfo = GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
             click.Invoke(form.TableList, {New ColumnClickEventArgs(0)})
             Assert.Equal({"1", "2", "10"}, Archive.Texts(form.TableList, 0))
@@ -62,8 +48,8 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ElementLinkButtonsNeedARecordAndARelation()
-        Using form As MainForm = TwoTables()
-            Assert.Equal({Second}, form.FilterCombo.Items.Cast(Of String)())
+        Using form As MainForm = Archive.TwoTables()
+            Assert.Equal({Archive.Second}, form.FilterCombo.Items.Cast(Of String)())
             Assert.True(form.ImportButton.Enabled And form.EditButton.Enabled And form.FilterBox.Enabled)
             form.TableList.Items(0).Selected = True
             Assert.True(form.HelpButton.Enabled And form.PrintButton.Enabled)
@@ -82,7 +68,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub FilterButtonsKeepTheRowsHoldingTheText()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             form.FilterBox.Text = "c"
             form.OpenButton.PerformClick()
             Assert.Equal({"C"}, Archive.Texts(form.TableList, 1))
@@ -99,64 +85,64 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub NewRecordIsInsertedChosenAndEdited()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             Archive.Answering(Archive.Typing("Dora"), Sub() form.ImportButton.PerformClick())
-            Assert.Equal("Dora", Archive.Query("SELECT name FROM [" & First & "] WHERE id = 11"))
+            Assert.Equal("Dora", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 11"))
             Assert.Equal({"11", "Dora"}, {form.TableList.SelectedItems(0).Text, form.TableList.SelectedItems(0).SubItems(1).Text})
         End Using
     End Sub
 
     <Fact>
     Public Sub EditRecordAsksForEachFieldAndWritesTheRow()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             form.TableList.Items.Cast(Of ListViewItem)().First(Function(item) item.Text = "10").Selected = True
             Archive.Answering(Archive.Typing("Anna"), Sub() form.HelpButton.PerformClick())
-            Assert.Equal("Anna", Archive.Query("SELECT name FROM [" & First & "] WHERE id = 10"))
-            Assert.Equal("b", Archive.Query("SELECT name FROM [" & First & "] WHERE id = 2"))
+            Assert.Equal("Anna", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 10"))
+            Assert.Equal("b", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 2"))
             Assert.Equal("Anna", form.TableList.SelectedItems(0).SubItems(1).Text)
         End Using
     End Sub
 
     <Fact>
     Public Sub EditElementRecordWritesTheRelatedRow()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             form.TableList.Items(0).Selected = True
             form.FilterCombo.SelectedIndex = 0
             form.ObjectList.Items.Cast(Of ListViewItem)().First(Function(item) item.Text = "8").Selected = True
             Archive.Answering(Archive.Typing("Eight"), Sub() form.CloseButton.PerformClick())
-            Assert.Equal("Eight", Archive.Query("SELECT title FROM [" & Second & "] WHERE id = 8"))
-            Assert.Equal("Seven", Archive.Query("SELECT title FROM [" & Second & "] WHERE id = 7"))
+            Assert.Equal("Eight", Archive.Query("SELECT title FROM [" & Archive.Second & "] WHERE id = 8"))
+            Assert.Equal("Seven", Archive.Query("SELECT title FROM [" & Archive.Second & "] WHERE id = 7"))
         End Using
     End Sub
 
     'EACH TABLE JOB CHANGES THE ARCHIVE, THEN ITS RELOAD STOPS AT LoadEntries' HIDDEN QUERY
     <Fact>
     Public Sub TableJobsChangeTheArchiveBeforeTheHiddenReload()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             Archive.Answering(AddressOf Archive.Cancel, Sub() form.DeleteButton.PerformClick())
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`3"), Sub() form.DeleteButton.PerformClick()))
             Assert.Equal("1", Archive.Query("SELECT count(*) FROM sqlite_master WHERE name = 'K^^`3'"))
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("born"), Sub() form.EditButton.PerformClick()))
-            Assert.Equal("0", Archive.Query("SELECT count(born) FROM [" & First & "]"))
+            Assert.Equal("0", Archive.Query("SELECT count(born) FROM [" & Archive.First & "]"))
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`4"), Sub() form.NextButton.PerformClick()))
             Assert.Equal("3", Archive.Query("SELECT count(*) FROM [K^^`4]"))
         End Using
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(AddressOf Archive.Accept, Sub() form.CopyButton.PerformClick()))
-            Assert.Equal("0", Archive.Query("SELECT count(*) FROM sqlite_master WHERE name = '" & First & "'"))
+            Assert.Equal("0", Archive.Query("SELECT count(*) FROM sqlite_master WHERE name = '" & Archive.First & "'"))
         End Using
     End Sub
 
     'THE LINK DIALOG OFFERS THE OTHER TABLES; A CHOICE GOES ON INTO THE HIDDEN LINK QUERIES
     <Fact>
     Public Sub LinkJobsOfferTheOtherTables()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             Dim offered As String = ""
             Archive.Answering(Sub(dialog)
                                   offered = dialog.Text & ": " & String.Join(",", dialog.Controls.OfType(Of ListBox)().First().Items.Cast(Of String)())
                                   dialog.Close()
                               End Sub, Sub() form.RefreshButton.PerformClick())
-            Assert.Equal("Link table: " & Second, offered)
+            Assert.Equal("Link table: " & Archive.Second, offered)
             Assert.False(AppState._isBusy)
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Sub(dialog)
                                                                           dialog.Controls.OfType(Of ListBox)().First().SelectedIndex = 0
@@ -168,7 +154,7 @@ Public Class MainWindowTests
     'DELETE RECORD, NEW AND DELETE ELEMENT LINK AND NEW FIELD AND LINK STOP INSIDE SQLITE AT THEIR HIDDEN QUERIES
     <Fact>
     Public Sub RecordLinkJobsStopAtTheirHiddenQueries()
-        Using form As MainForm = TwoTables()
+        Using form As MainForm = Archive.TwoTables()
             form.TableList.Items(0).Selected = True
             form.FilterCombo.SelectedIndex = 0
             form.ObjectList.Items(0).Selected = True
