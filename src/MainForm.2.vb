@@ -47,83 +47,85 @@ Partial Public NotInheritable Class MainForm
     Private Sub LoadEntries()
         Dim wIndex As Integer
         AppState.DB_ApriDB()
+        Dim dbReader As SQLiteDataReader = Nothing
+        Try
+            ResultList.Items.Clear()
+            ResultList.Columns.Clear()
 
-        ResultList.Items.Clear()
-        ResultList.Columns.Clear()
+            ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), 0)
+            ResultList.Columns.Add(StringLookup.Decode("|P[" & ChrW(17)), 0)
+            ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), AppState._rowHeight)
 
-        ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), 0)
-        ResultList.Columns.Add(StringLookup.Decode("|P[" & ChrW(17)), 0)
-        ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), AppState._rowHeight)
+            ResultList.Groups(0).Header = Localizer.Translate(StringLookup.Decode("LK^Q[^M["))
+            ResultList.Groups(1).Header = Localizer.Translate(StringLookup.Decode("LZROSV\V" & ChrW(16) & "ZSZQ\P"))
+            ResultList.Groups(2).Header = Localizer.Translate(StringLookup.Decode("LOZ\VYV\WZ`[V`MZS^EVPQZ"))
 
-        ResultList.Groups(0).Header = Localizer.Translate(StringLookup.Decode("LK^Q[^M["))
-        ResultList.Groups(1).Header = Localizer.Translate(StringLookup.Decode("LZROSV\V" & ChrW(16) & "ZSZQ\P"))
-        ResultList.Groups(2).Header = Localizer.Translate(StringLookup.Decode("LOZ\VYV\WZ`[V`MZS^EVPQZ"))
+            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode(ChrW(19) & ChrW(31) & "O" & ChrW(14) & "KQ^RZ" & ChrW(31) & "ympr" & ChrW(31) & "K^J`K^]SZL" & ChrW(31) & "pm{zm" & ChrW(31) & "}f" & ChrW(31) & "^") & AppState._searchFilter
 
-        AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode(ChrW(19) & ChrW(31) & "O" & ChrW(14) & "KQ^RZ" & ChrW(31) & "ympr" & ChrW(31) & "K^J`K^]SZL" & ChrW(31) & "pm{zm" & ChrW(31) & "}f" & ChrW(31) & "^") & AppState._searchFilter
+            wIndex = 0
+            dbReader = AppState._readCommand.ExecuteReader()
+            Do While dbReader.Read() = True
+                If IsDBNull(dbReader(1)) = True Then
+                    ResultList.Items.Add(StringLookup.Decode(""))
+                Else
+                    ResultList.Items.Add(dbReader(1))
+                End If
+                If IsDBNull(dbReader(0)) = True Then
+                    ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
+                Else
+                    ResultList.Items(wIndex).SubItems.Add(Trim(dbReader(2)) & Trim(dbReader(0)))
+                End If
+                If IsDBNull(dbReader(1)) = True Then
+                    ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
+                Else
+                    ResultList.Items(wIndex).SubItems.Add(dbReader(1))
+                End If
+                If ResultList.Columns(2).Width < (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6) Then
+                    ResultList.Columns(2).Width = (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6)
+                End If
 
-        wIndex = 0
-        Dim dbReader As SQLiteDataReader
-        dbReader = AppState._readCommand.ExecuteReader()
-        Do While dbReader.Read() = True
-            If IsDBNull(dbReader(1)) = True Then
+                'INSERISCI ASSOCIAZIONI IN LISTA
+                AppState.S_GruppoListView(Trim(dbReader(2)), ResultList, wIndex)
+
+                wIndex += 1
+            Loop
+            dbReader.Close()
+
+            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("")
+            dbReader = AppState._readCommand.ExecuteReader()
+            Do While dbReader.Read() = True
+
                 ResultList.Items.Add(StringLookup.Decode(""))
-            Else
-                ResultList.Items.Add(dbReader(1))
-            End If
-            If IsDBNull(dbReader(0)) = True Then
-                ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
-            Else
-                ResultList.Items(wIndex).SubItems.Add(Trim(dbReader(2)) & Trim(dbReader(0)))
-            End If
-            If IsDBNull(dbReader(1)) = True Then
-                ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
-            Else
-                ResultList.Items(wIndex).SubItems.Add(dbReader(1))
-            End If
-            If ResultList.Columns(2).Width < (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6) Then
-                ResultList.Columns(2).Width = (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6)
-            End If
+                If IsDBNull(dbReader(0)) = True Then
+                    ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
+                Else
+                    ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode("K^K`") & Trim(dbReader(0)))
+                End If
+                If IsDBNull(dbReader(1)) = True Then
+                    ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
+                Else
+                    ResultList.Items(wIndex).SubItems.Add(dbReader(1))
+                End If
+                If IsDBNull(dbReader(2)) = True Then
+                    ResultList.Items(wIndex).SubItems(2).Text = ResultList.Items(wIndex).SubItems(2).Text & StringLookup.Decode(ChrW(18))
+                Else
+                    ResultList.Items(wIndex).SubItems(2).Text = ResultList.Items(wIndex).SubItems(2).Text & StringLookup.Decode(ChrW(18)) & dbReader(2)
+                End If
+                ResultList.Items(wIndex).Text = ResultList.Items(wIndex).SubItems(2).Text
+                If ResultList.Columns(2).Width < (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6) Then
+                    ResultList.Columns(2).Width = (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6)
+                End If
 
-            'INSERISCI ASSOCIAZIONI IN LISTA
-            AppState.S_GruppoListView(Trim(dbReader(2)), ResultList, wIndex)
+                'INSERISCI ASSOCIAZIONI IN LISTA
+                AppState.S_GruppoListView(StringLookup.Decode("K^K`"), ResultList, wIndex)
 
-            wIndex += 1
-        Loop
-        dbReader.Close()
-
-        AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("")
-        dbReader = AppState._readCommand.ExecuteReader()
-        Do While dbReader.Read() = True
-
-            ResultList.Items.Add(StringLookup.Decode(""))
-            If IsDBNull(dbReader(0)) = True Then
-                ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
-            Else
-                ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode("K^K`") & Trim(dbReader(0)))
-            End If
-            If IsDBNull(dbReader(1)) = True Then
-                ResultList.Items(wIndex).SubItems.Add(StringLookup.Decode(""))
-            Else
-                ResultList.Items(wIndex).SubItems.Add(dbReader(1))
-            End If
-            If IsDBNull(dbReader(2)) = True Then
-                ResultList.Items(wIndex).SubItems(2).Text = ResultList.Items(wIndex).SubItems(2).Text & StringLookup.Decode(ChrW(18))
-            Else
-                ResultList.Items(wIndex).SubItems(2).Text = ResultList.Items(wIndex).SubItems(2).Text & StringLookup.Decode(ChrW(18)) & dbReader(2)
-            End If
-            ResultList.Items(wIndex).Text = ResultList.Items(wIndex).SubItems(2).Text
-            If ResultList.Columns(2).Width < (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6) Then
-                ResultList.Columns(2).Width = (Len(ResultList.Items(wIndex).SubItems(2).Text) * 6)
-            End If
-
-            'INSERISCI ASSOCIAZIONI IN LISTA
-            AppState.S_GruppoListView(StringLookup.Decode("K^K`"), ResultList, wIndex)
-
-            wIndex += 1
-        Loop
-        dbReader.Close()
-
-        AppState.DB_ChiudiDB()
+                wIndex += 1
+            Loop
+            dbReader.Close()
+        Finally
+            If dbReader IsNot Nothing Then dbReader.Close()
+            AppState.DB_ChiudiDB()
+        End Try
 
     End Sub
 

@@ -58,6 +58,8 @@ Partial Public NotInheritable Class MainForm
                     End If
                     AppState._readCommand.CommandText = StringLookup.GetText("") & _currentCode & StringLookup.GetText("") & entryId & StringLookup.GetText(Chr(4))
                     AppState._readCommand.ExecuteNonQuery()
+                    lookupCommand.Dispose()
+                    insertCommand.Dispose()
 
                     AppState.CloseConnection()
 

@@ -70,7 +70,9 @@ Partial Public NotInheritable Class MainForm
                                     cellText = list.Columns(col).Text
                                 Catch ex As Exception
                                 End Try
-                                e.Graphics.DrawRectangle(New Pen(Brushes.LightGray, 2), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                Using borderPen As New Pen(Brushes.LightGray, 2)
+                                    e.Graphics.DrawRectangle(borderPen, x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                End Using
                                 If e.Graphics.MeasureString(cellText, headerFont).Width < list.Columns(col).Width Then
                                     e.Graphics.DrawString(cellText, headerFont, Brushes.DarkGray, x, y)
                                 Else
@@ -124,7 +126,7 @@ Partial Public NotInheritable Class MainForm
                                 cellText = list.Items(_firstRowIndex).SubItems(col).Text
                             Catch ex As Exception
                             End Try
-                            e.Graphics.DrawRectangle(New Pen(Brushes.LightGray), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                            e.Graphics.DrawRectangle(Pens.LightGray, x, y, list.Columns(col).Width, lineHeight * linesPerRow)
                             If e.Graphics.MeasureString(cellText, itemFont).Width < list.Columns(col).Width Then
                                 e.Graphics.DrawString(cellText, itemFont, Brushes.Black, x, y)
                             Else
@@ -186,6 +188,10 @@ Partial Public NotInheritable Class MainForm
 
             e.HasMorePages = False
         End If
+        itemFont.Dispose()
+        headerFont.Dispose()
+        titleFont.Dispose()
+        footerFont.Dispose()
 
     End Sub
 
@@ -254,7 +260,9 @@ Partial Public NotInheritable Class MainForm
                                     cellText = list.Columns(col).Text
                                 Catch ex As Exception
                                 End Try
-                                e.Graphics.DrawRectangle(New Pen(Brushes.LightGray, 2), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                Using borderPen As New Pen(Brushes.LightGray, 2)
+                                    e.Graphics.DrawRectangle(borderPen, x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                                End Using
                                 If e.Graphics.MeasureString(cellText, headerFont).Width < list.Columns(col).Width Then
                                     e.Graphics.DrawString(cellText, headerFont, Brushes.DarkGray, x, y)
                                 Else
@@ -308,7 +316,7 @@ Partial Public NotInheritable Class MainForm
                                 cellText = list.Items(_layoutTop).SubItems(col).Text
                             Catch ex As Exception
                             End Try
-                            e.Graphics.DrawRectangle(New Pen(Brushes.LightGray), x, y, list.Columns(col).Width, lineHeight * linesPerRow)
+                            e.Graphics.DrawRectangle(Pens.LightGray, x, y, list.Columns(col).Width, lineHeight * linesPerRow)
                             If e.Graphics.MeasureString(cellText, itemFont).Width < list.Columns(col).Width Then
                                 e.Graphics.DrawString(cellText, itemFont, Brushes.Black, x, y)
                             Else
@@ -369,6 +377,10 @@ Partial Public NotInheritable Class MainForm
 
             e.HasMorePages = False
         End If
+        itemFont.Dispose()
+        headerFont.Dispose()
+        titleFont.Dispose()
+        footerFont.Dispose()
 
     End Sub
 
@@ -591,6 +603,7 @@ Partial Public NotInheritable Class MainForm
 
         dialog.ShowDialog()
         dialog.Focus()
+        dialog.Dispose()
 
     End Sub
 
