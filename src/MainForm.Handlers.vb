@@ -427,7 +427,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'PRINT BUTTON MENU ITEM
-    Private Sub PrintSecondDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles ExportMenuItem.Click
+    Private Sub PrintSecondDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles ExportMenuItem.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PrintFirstDocumentRetry(ByVal sender As Object, ByVal e As EventArgs) Handles AboutMenuItem2.Click
+    Private Sub PrintFirstDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles AboutMenuItem2.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -505,16 +505,16 @@ Partial Public NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub PageSetupButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem.Click
+    Private Sub PageSetupBelowClick(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem.Click
         ShowPageSetup()
     End Sub
-    Private Sub PageSetupMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem2.Click
+    Private Sub PageSetupAboveClick(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem2.Click
         ShowPageSetup()
     End Sub
     Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolsMenuItem.Click
         Close()
     End Sub
-    Private Sub StartupCheck(ByVal sender As Object, ByVal e As EventArgs) Handles CollapseMenuItem.Click
+    Private Sub OpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles CollapseMenuItem.Click
         If AppState._selectedIndex > 0 Then
             MsgBox(Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(13))) & StringLookup.GetString(ChrW(19) & ChrW(31)) & Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`\PQKVQJ^MZ")) & StringLookup.GetString(ChrW(17)) & Environment.NewLine & Environment.NewLine & Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(12))) & StringLookup.GetString(ChrW(31)) & Localizer.GetText(StringLookup.GetString("MV^IIV^MZ`OMPXM^RR^")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
         Else
@@ -529,7 +529,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ResultList.MouseUp
+    Private Sub TablesListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ResultList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             SettingsMenuItem.Enabled = DeleteButton.Enabled
             ImportMenuItem.Enabled = EditButton.Enabled
@@ -540,25 +540,25 @@ Partial Public NotInheritable Class MainForm
             RowContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub ExecuteFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click, DeleteButton.Click
-        RemoveEntry()
+    Private Sub NewTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click, DeleteButton.Click
+        NewTable()
     End Sub
-    Private Sub ExecuteSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click, EditButton.Click
-        EditEntry()
+    Private Sub EditTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click, EditButton.Click
+        EditTable()
     End Sub
-    Private Sub ExecuteThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click, NextButton.Click
-        MoveToNextEntry()
+    Private Sub RenameTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click, NextButton.Click
+        RenameTable()
     End Sub
-    Private Sub ExecuteFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, CopyButton.Click
-        CopyEntry()
+    Private Sub DeleteTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, CopyButton.Click
+        DeleteTable()
     End Sub
-    Private Sub ExecuteFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click, RefreshButton.Click
-        RelocateEntry()
+    Private Sub NewTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click, RefreshButton.Click
+        NewTableLink()
     End Sub
-    Private Sub ExecuteSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click, ExportButton.Click
-        RemoveRelatedEntry()
+    Private Sub DeleteTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click, ExportButton.Click
+        DeleteTableLink()
     End Sub
-    Private Sub ShowContextMenuOne(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TableList.MouseUp
+    Private Sub MainListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TableList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right And ImportButton.Enabled Then
             SortMenuItem.Enabled = ImportButton.Enabled
             GroupMenuItem.Enabled = PrintButton.Enabled
@@ -566,7 +566,7 @@ Partial Public NotInheritable Class MainForm
             ListContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub ShowContextMenuTwo(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ObjectList.MouseUp
+    Private Sub RelatedListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ObjectList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right And PreviewButton.Enabled Then
             FilterMenuItem.Enabled = PreviewButton.Enabled
             ShowMenuItem.Enabled = SettingsButton.Enabled
@@ -575,26 +575,26 @@ Partial Public NotInheritable Class MainForm
             TreeContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub ExecuteSeventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click, ImportButton.Click
-        ImportEntry()
+    Private Sub NewRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click, ImportButton.Click
+        NewRecord()
     End Sub
-    Private Sub ExecuteEighthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click, PrintButton.Click
-        UpdateSelectedEntry()
-    End Sub
-    Private Sub ExecuteNinthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click, HelpButton.Click
-        ShowEntryInfo()
-    End Sub
-    Private Sub ExecuteTenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click, PreviewButton.Click
-        InsertRecord()
-    End Sub
-    Private Sub ExecuteEleventhCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click, SettingsButton.Click
+    Private Sub DeleteRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click, PrintButton.Click
         DeleteRecord()
     End Sub
-    Private Sub ExecuteTwelfthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click, CloseButton.Click
-        CloseRecord()
+    Private Sub EditRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click, HelpButton.Click
+        EditRecord()
     End Sub
-    Private Sub ExecuteThirteenthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click, ZoomButton.Click
-        CreateRecord()
+    Private Sub NewElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click, PreviewButton.Click
+        NewElementLink()
+    End Sub
+    Private Sub DeleteElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click, SettingsButton.Click
+        DeleteElementLink()
+    End Sub
+    Private Sub EditElementRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click, CloseButton.Click
+        EditElementRecord()
+    End Sub
+    Private Sub NewFieldAndLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click, ZoomButton.Click
+        NewFieldAndLink()
     End Sub
 
     Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem2.Click
@@ -607,15 +607,15 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub SelectModeFirst(ByVal sender As Object, ByVal e As EventArgs) Handles LockMenuItem.Click
+    Private Sub EnglishClick(ByVal sender As Object, ByVal e As EventArgs) Handles LockMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("ZQX")
         RefreshFilteredList()
     End Sub
-    Private Sub SelectModeSecond(ByVal sender As Object, ByVal e As EventArgs) Handles UnlockMenuItem.Click
+    Private Sub SpanishClick(ByVal sender As Object, ByVal e As EventArgs) Handles UnlockMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("ZLO")
         RefreshFilteredList()
     End Sub
-    Private Sub SelectModeThird(ByVal sender As Object, ByVal e As EventArgs) Handles ReloadMenuItem.Click
+    Private Sub ItalianClick(ByVal sender As Object, ByVal e As EventArgs) Handles ReloadMenuItem.Click
         AppState._searchFilter = StringLookup.GetString("VK^")
         RefreshFilteredList()
     End Sub

@@ -3,7 +3,7 @@ Imports System.Data.SQLite
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Sub UpdateSelectedEntry()
+    Public Sub DeleteRecord()
 
         If TableList.SelectedIndices.Count > 0 Then
             Dim entryId As Integer = CInt(Val(Trim(TableList.SelectedItems(0).Text)))
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub InsertRecord()
+    Private Sub NewElementLink()
 
         If PreviewButton.Enabled Then
 
@@ -129,7 +129,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub DeleteRecord()
+    Private Sub DeleteElementLink()
         If SettingsButton.Enabled And ObjectList.SelectedIndices.Count = 1 Then
             Dim confirmed As Boolean = AppState.ConfirmAction(Localizer.Translate(StringLookup.GetText("[PR^Q[^" & Chr(15) & Chr(15) & Chr(13))), Me.Location, Me.Size)
             If confirmed Then
@@ -152,7 +152,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub CreateRecord()
+    Private Sub NewFieldAndLink()
 
         If ZoomButton.Enabled Then
 
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub RelocateEntry()
+    Private Sub NewTableLink()
 
         If Not AppState._isBusy Then
             AppState._isBusy = True
@@ -275,7 +275,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub RemoveRelatedEntry()
+    Private Sub DeleteTableLink()
 
         If Not AppState._isBusy Then
             AppState._isBusy = True

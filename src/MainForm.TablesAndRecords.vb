@@ -54,7 +54,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'NEW TABLE
-    Private Sub RemoveEntry()
+    Private Sub NewTable()
         Dim name As String = Trim(InputBox(Localizer.Translate("Table name"), Localizer.Translate("New table")))
         If name <> "" Then
             ChangeTables("CREATE TABLE [" & name & "] (id INTEGER PRIMARY KEY)")
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'EDIT TABLE: A NEW FIELD
-    Private Sub EditEntry()
+    Private Sub EditTable()
         Dim field As String = Trim(InputBox(Localizer.Translate("Field name"), Localizer.Translate("Edit table")))
         If field <> "" Then
             ChangeTables("ALTER TABLE [" & Trim(_currentCode) & "] ADD COLUMN [" & field & "]")
@@ -70,7 +70,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'RENAME TABLE
-    Private Sub MoveToNextEntry()
+    Private Sub RenameTable()
         Dim name As String = Trim(InputBox(Localizer.Translate("New name"), Localizer.Translate("Rename table"), Trim(_currentCode)))
         If name <> "" Then
             ChangeTables("ALTER TABLE [" & Trim(_currentCode) & "] RENAME TO [" & name & "]")
@@ -78,13 +78,13 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'DELETE TABLE
-    Private Sub CopyEntry()
+    Private Sub DeleteTable()
         If AppState.ConfirmAction(Localizer.Translate("Delete table") & " " & Trim(_currentCode), Me.Location, Me.Size) Then
             ChangeTables("DROP TABLE [" & Trim(_currentCode) & "]")
         End If
     End Sub
 
-    'RUNS A CHANGE OF THE ARCHIVE'S TABLES, THEN RELOADS THE TABLES LIST AS RelocateEntry DOES
+    'RUNS A CHANGE OF THE ARCHIVE'S TABLES, THEN RELOADS THE TABLES LIST AS NewTableLink DOES
     Private Sub ChangeTables(ByVal sql As String)
         AppState.OpenConnection()
         AppState._readCommand.CommandText = sql
@@ -96,7 +96,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'NEW RECORD
-    Private Sub ImportEntry()
+    Private Sub NewRecord()
         AppState.OpenConnection()
         AppState._readCommand.CommandText = "INSERT INTO [" & Trim(_currentCode) & "] DEFAULT VALUES"
         AppState._readCommand.ExecuteNonQuery()
@@ -104,18 +104,18 @@ Partial Public NotInheritable Class MainForm
         AppState.CloseConnection()
         Call doUpdateJoinList(False)
         SelectRow(TableList, newId)
-        Call ShowEntryInfo()
+        Call EditRecord()
     End Sub
 
     'EDIT RECORD
-    Private Sub ShowEntryInfo()
+    Private Sub EditRecord()
         If TableList.SelectedItems.Count = 1 Then
             EditRow(TableList, _currentCode)
         End If
     End Sub
 
     'EDIT ELEMENT RECORD
-    Private Sub CloseRecord()
+    Private Sub EditElementRecord()
         If ObjectList.SelectedItems.Count = 1 Then
             EditRow(ObjectList, _currentElementName)
         End If
