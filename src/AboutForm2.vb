@@ -13,11 +13,11 @@ Partial Public NotInheritable Class AboutForm2
         Me.Text = String.Format(StringLookup.GetString("vQYPMR^EVPQV" & ChrW(31) & "LJ" & ChrW(31) & "D" & ChrW(15) & "B"), applicationTitle)
         ' Initialize all of the text displayed on the About Box.
 
-        Me.PathLabel.Text = AppState._defaultFilter & "" & AppState._pendingPath
+        Me.PathLabel.Text = AppState._version & "" & AppState._archivePath
 
         Me.ProductNameLabel.Text = StringLookup.GetString("\.^ZSoMP[J\\Kq^RZ")
-        Me.VersionLabel.Text = AppState._defaultFilter & StringLookup.GetString(ChrW(31) & "Z[VKVPQ")
-        Me.CopyrightLabel.Text = StringLookup.GetString("EqrZ^SloQRSK") & AppState._pendingPath
+        Me.VersionLabel.Text = AppState._version & StringLookup.GetString(ChrW(31) & "Z[VKVPQ")
+        Me.CopyrightLabel.Text = StringLookup.GetString("EqrZ^SloQRSK") & AppState._archivePath
         Me.CompanyNameLabel.Text = StringLookup.GetString("\.^ZS|PRO^QFq^RZ")
         Me.DescriptionTextBox.Text = StringLookup.GetString("{ZL\MVOKVPQ" & ChrW(5)) & _
             System.Environment.NewLine & System.Environment.NewLine & _

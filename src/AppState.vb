@@ -6,13 +6,13 @@ Friend Module AppState
     Public _readCommand As SQLiteCommand
 
     'ARCHIVE PATH, EMPTY UNTIL ONE IS OPENED
-    Public _pendingPath As String = ""
+    Public _archivePath As String = ""
     'LANGUAGE TOKEN, EMPTY = ENGLISH
-    Public _searchFilter As String = ""
-    'EDITION SHOWN IN THE ABOUT BOX
-    Public _defaultFilter As String = "1.0"
+    Public _language As String = ""
+    'VERSION SHOWN IN THE ABOUT BOX
+    Public _version As String = "1.0"
     'WIDTH OF THE TABLES LIST'S NAME COLUMN
-    Public _rowHeight As Integer = 150
+    Public _nameColumnWidth As Integer = 150
     Public _isBusy As Boolean
     Public _selectedIndex As Integer
     Public _backupCount As Integer
@@ -21,7 +21,7 @@ Friend Module AppState
     Private _windowSize As Size
 
     Public Sub OpenConnection()
-        _readConnection = New SQLiteConnection("Data Source=" & _pendingPath)
+        _readConnection = New SQLiteConnection("Data Source=" & _archivePath)
         _readConnection.Open()
         _readCommand = _readConnection.CreateCommand()
     End Sub
@@ -39,11 +39,11 @@ Friend Module AppState
     End Sub
 
     'ASKS FOR THE ARCHIVE; A NEW NAME IS ALLOWED, SQLITE MAKES THE FILE
-    Public Function CheckStartup(ByVal location As Point, ByVal size As Point) As Boolean
+    Public Function ChooseArchive(ByVal location As Point, ByVal size As Point) As Boolean
         Using dialog As New OpenFileDialog
             dialog.CheckFileExists = False
             If dialog.ShowDialog() = DialogResult.OK Then
-                _pendingPath = dialog.FileName
+                _archivePath = dialog.FileName
                 Return True
             End If
         End Using
@@ -109,7 +109,7 @@ Friend Module AppState
         Return Format(CDate(text), "yyyyMMdd")
     End Function
 
-    Public Sub PopulateListView(ByVal list As ListView, ByVal column As Integer, ByVal header As ColumnHeader)
+    Public Sub SortListView(ByVal list As ListView, ByVal column As Integer, ByVal header As ColumnHeader)
         list.ListViewItemSorter = New ListViewColumnSorter(column, SortOrder.Ascending)
         list.Sort()
     End Sub
@@ -129,7 +129,7 @@ Friend Module AppState
     'THE ARCHIVE'S TABLES, FROM SQLITE'S OWN CATALOG
     Friend Function ArchiveTables() As List(Of String)
         Dim names As New List(Of String)
-        Using connection As New SQLiteConnection("Data Source=" & _pendingPath)
+        Using connection As New SQLiteConnection("Data Source=" & _archivePath)
             connection.Open()
             Dim command As SQLiteCommand = connection.CreateCommand()
             command.CommandText = "SELECT name FROM sqlite_master WHERE type = @type ORDER BY name"

@@ -46,13 +46,13 @@ Friend Module Localizer
         {"Cancel", {"Cancelar", "Annulla"}}
     }
 
-    'THE CAPTION OF KEY IN THE LANGUAGE THAT AppState._searchFilter HOLDS
+    'THE CAPTION OF KEY IN THE LANGUAGE THAT AppState._language HOLDS
     Public Function Translate(ByVal key As String) As String
         Dim captions As String() = Nothing
         If _captions.TryGetValue(key, captions) Then
-            If AppState._searchFilter = StringLookup.GetString("ZLO") Then
+            If AppState._language = StringLookup.GetString("ZLO") Then
                 Return captions(0)
-            ElseIf AppState._searchFilter = StringLookup.GetString("VK^") Then
+            ElseIf AppState._language = StringLookup.GetString("VK^") Then
                 Return captions(1)
             End If
         End If

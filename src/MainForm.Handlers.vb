@@ -518,7 +518,7 @@ Partial Public NotInheritable Class MainForm
         If AppState._selectedIndex > 0 Then
             MsgBox(Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(13))) & StringLookup.GetString(ChrW(19) & ChrW(31)) & Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`\PQKVQJ^MZ")) & StringLookup.GetString(ChrW(17)) & Environment.NewLine & Environment.NewLine & Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(12))) & StringLookup.GetString(ChrW(31)) & Localizer.GetText(StringLookup.GetString("MV^IIV^MZ`OMPXM^RR^")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
         Else
-            Dim confirmed As Boolean = AppState.CheckStartup(Location, CType(Size, Point))
+            Dim confirmed As Boolean = AppState.ChooseArchive(Location, CType(Size, Point))
             If confirmed = True Then
 
                 LoadEntries()
@@ -608,16 +608,16 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub EnglishClick(ByVal sender As Object, ByVal e As EventArgs) Handles LockMenuItem.Click
-        AppState._searchFilter = StringLookup.GetString("ZQX")
-        RefreshFilteredList()
+        AppState._language = StringLookup.GetString("ZQX")
+        ApplyLanguage()
     End Sub
     Private Sub SpanishClick(ByVal sender As Object, ByVal e As EventArgs) Handles UnlockMenuItem.Click
-        AppState._searchFilter = StringLookup.GetString("ZLO")
-        RefreshFilteredList()
+        AppState._language = StringLookup.GetString("ZLO")
+        ApplyLanguage()
     End Sub
     Private Sub ItalianClick(ByVal sender As Object, ByVal e As EventArgs) Handles ReloadMenuItem.Click
-        AppState._searchFilter = StringLookup.GetString("VK^")
-        RefreshFilteredList()
+        AppState._language = StringLookup.GetString("VK^")
+        ApplyLanguage()
     End Sub
 
 

@@ -67,7 +67,7 @@ Partial Public NotInheritable Class MainForm
 
                     Call doUpdateJoinList(False)
 
-                    Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+                    Call AppState.SortListView(TableList, _primarySortColumn, _primaryColumnHeader)
 
                     If Trim(FilterCombo.Text) <> StringLookup.GetText("") Then
                         ObjectList.ListViewItemSorter = New ListViewColumnSorter(0, SortOrder.None)
@@ -110,7 +110,7 @@ Partial Public NotInheritable Class MainForm
 
                 Call doUpdateTableViewList(False)
 
-                Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+                Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
 
                 foundIndex = -1
 
@@ -145,7 +145,7 @@ Partial Public NotInheritable Class MainForm
                 ObjectList.ListViewItemSorter = New ListViewColumnSorter(0, SortOrder.None)
                 Call doUpdateTableViewList(False)
 
-                Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+                Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
 
                 Call Me.UpdateSelectionState()
             End If
@@ -191,7 +191,7 @@ Partial Public NotInheritable Class MainForm
                 AppState.CloseConnection()
 
                 Call doUpdateTableViewList(False)
-                Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+                Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
 
                 foundIndex = -1
 
@@ -325,7 +325,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ClearCheckboxes()
+    Private Sub UncheckViewButtons()
 
         SaveButton.Checked = False
         UndoButton.Checked = False

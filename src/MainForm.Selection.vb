@@ -54,13 +54,13 @@ Partial Public NotInheritable Class MainForm
 
             ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), 0)
             ResultList.Columns.Add(StringLookup.Decode("|P[" & ChrW(17)), 0)
-            ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), AppState._rowHeight)
+            ResultList.Columns.Add(Localizer.Translate(StringLookup.Decode("K^]ZSSZ")), AppState._nameColumnWidth)
 
             ResultList.Groups(0).Header = Localizer.Translate(StringLookup.Decode("LK^Q[^M["))
             ResultList.Groups(1).Header = Localizer.Translate(StringLookup.Decode("LZROSV\V" & ChrW(16) & "ZSZQ\P"))
             ResultList.Groups(2).Header = Localizer.Translate(StringLookup.Decode("LOZ\VYV\WZ`[V`MZS^EVPQZ"))
 
-            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode(ChrW(19) & ChrW(31) & "O" & ChrW(14) & "KQ^RZ" & ChrW(31) & "ympr" & ChrW(31) & "K^J`K^]SZL" & ChrW(31) & "pm{zm" & ChrW(31) & "}f" & ChrW(31) & "^") & AppState._searchFilter
+            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._language & StringLookup.Decode(ChrW(19) & ChrW(31) & "O" & ChrW(14) & "KQ^RZ" & ChrW(31) & "ympr" & ChrW(31) & "K^J`K^]SZL" & ChrW(31) & "pm{zm" & ChrW(31) & "}f" & ChrW(31) & "^") & AppState._language
 
             wIndex = 0
             dbReader = AppState._readCommand.ExecuteReader()
@@ -91,7 +91,7 @@ Partial Public NotInheritable Class MainForm
             Loop
             dbReader.Close()
 
-            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("") & AppState._searchFilter & StringLookup.Decode("")
+            AppState._readCommand.CommandText = StringLookup.Decode("") & AppState._language & StringLookup.Decode("") & AppState._language & StringLookup.Decode("")
             dbReader = AppState._readCommand.ExecuteReader()
             Do While dbReader.Read() = True
 

@@ -159,7 +159,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'CAPTIONS IN THE CHOSEN LANGUAGE, THEN THE OPEN ARCHIVE AGAIN
-    Private Sub RefreshFilteredList()
+    Private Sub ApplyLanguage()
         ExportMenuItem2.Text = Localizer.Translate("File")
         CollapseMenuItem.Text = Localizer.Translate("Open")
         ToolsMenuItem.Text = Localizer.Translate("Exit")
@@ -212,7 +212,7 @@ Partial Public NotInheritable Class MainForm
         HideMenuItem.Text = CloseButton.Text
         ZoomButton.Text = Localizer.Translate("New field and link")
         ExpandMenuItem.Text = ZoomButton.Text
-        If AppState._pendingPath <> "" Then
+        If AppState._archivePath <> "" Then
             Call LoadEntries()
             Call InitializeView()
             Call UpdateSelectionState()
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class MainForm
         Call InitializeView()
         If ResultList.SelectedIndices.Count > 0 Then
             Call doUpdateJoinList(False)
-            Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+            Call AppState.SortListView(TableList, _primarySortColumn, _primaryColumnHeader)
         End If
         Call UpdateSelectionState()
     End Sub
@@ -235,7 +235,7 @@ Partial Public NotInheritable Class MainForm
             _currentRowIndex = CInt(Val(Trim(TableList.SelectedItems(0).Text)))
             If Trim(FilterCombo.Text) <> "" Then
                 Call doUpdateTableViewList(False)
-                Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+                Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
             End If
         End If
         Call UpdateSelectionState()
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class MainForm
         If FilterCombo.SelectedIndex > -1 Then
             _currentElementName = FilterCombo.Text
             Call doUpdateTableViewList(False)
-            Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+            Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
         End If
         Call UpdateSelectionState()
     End Sub
@@ -257,14 +257,14 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub FilterMainList(ByVal sender As Object, ByVal e As EventArgs) Handles OpenButton.Click
         Call doUpdateJoinList(True)
-        Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+        Call AppState.SortListView(TableList, _primarySortColumn, _primaryColumnHeader)
         Call UpdateSelectionState()
     End Sub
 
     Private Sub FilterRelatedList(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
         If Trim(FilterCombo.Text) <> "" Then
             Call doUpdateTableViewList(True)
-            Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+            Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
         End If
         Call UpdateSelectionState()
     End Sub
@@ -272,18 +272,18 @@ Partial Public NotInheritable Class MainForm
     Private Sub MainListColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles TableList.ColumnClick
         _primarySortColumn = e.Column
         _primaryColumnHeader = TableList.Columns(e.Column)
-        Call AppState.PopulateListView(TableList, _primarySortColumn, _primaryColumnHeader)
+        Call AppState.SortListView(TableList, _primarySortColumn, _primaryColumnHeader)
     End Sub
 
     Private Sub RelatedListColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ObjectList.ColumnClick
         _secondarySortColumn = e.Column
         _elementsColumnHeader = ObjectList.Columns(e.Column)
-        Call AppState.PopulateListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
+        Call AppState.SortListView(ObjectList, _secondarySortColumn, _elementsColumnHeader)
     End Sub
 
     'THE FOUR VIEWS OF THE TABLES LIST
     Private Sub ViewButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click, UndoButton.Click, RedoButton.Click, FindButton.Click
-        Call ClearCheckboxes()
+        Call UncheckViewButtons()
         CType(sender, ToolStripButton).Checked = True
         ResultList.ShowGroups = sender IsNot RedoButton
         If sender Is SaveButton Then

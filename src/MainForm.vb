@@ -155,7 +155,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        RefreshFilteredList()
+        ApplyLanguage()
     End Sub
 
     'Form overrides dispose to clean up the component list.

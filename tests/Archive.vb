@@ -9,12 +9,12 @@ Friend Module Archive
     Public Const Second As String = Prefix & "2"
 
     Public Sub Make(ParamArray statements As String())
-        AppState._pendingPath = IO.Path.GetTempFileName()
+        AppState._archivePath = IO.Path.GetTempFileName()
         Run(statements)
     End Sub
 
     Public Sub Run(ParamArray statements As String())
-        Using connection As New SQLiteConnection("Data Source=" & AppState._pendingPath)
+        Using connection As New SQLiteConnection("Data Source=" & AppState._archivePath)
             connection.Open()
             For Each statement As String In statements
                 Using command As New SQLiteCommand(statement, connection)
@@ -25,7 +25,7 @@ Friend Module Archive
     End Sub
 
     Public Function Query(ByVal sql As String) As String
-        Using connection As New SQLiteConnection("Data Source=" & AppState._pendingPath)
+        Using connection As New SQLiteConnection("Data Source=" & AppState._archivePath)
             connection.Open()
             Using command As New SQLiteCommand(sql, connection)
                 Return Convert.ToString(command.ExecuteScalar())
@@ -35,8 +35,8 @@ Friend Module Archive
 
     'THE MAIN WINDOW AS THE PROGRAM MAKES IT, IN ENGLISH WITH NO ARCHIVE OPEN
     Public Function ShowForm() As MainForm
-        AppState._pendingPath = ""
-        AppState._searchFilter = ""
+        AppState._archivePath = ""
+        AppState._language = ""
         AppState._isBusy = False
         Dim form As New MainForm()
         form.Show()

@@ -169,10 +169,10 @@ Public Class MainWindowTests
     Public Sub OpenAsksForTheArchiveAndGoesOnIntoLoadEntries()
         Using form As MainForm = Archive.ShowForm()
             Archive.Answering(AddressOf Archive.Cancel, Sub() form.CollapseMenuItem.PerformClick())
-            Assert.Equal("", AppState._pendingPath)
+            Assert.Equal("", AppState._archivePath)
             Dim path As String = IO.Path.GetTempFileName()
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing(path), Sub() form.CollapseMenuItem.PerformClick()))
-            Assert.Equal(path, AppState._pendingPath)
+            Assert.Equal(path, AppState._archivePath)
         End Using
     End Sub
 
