@@ -54,30 +54,25 @@ Partial NotInheritable Class MainForm
     Friend WithEvents PreviewDialog As System.Windows.Forms.PrintPreviewDialog
     Friend WithEvents ReportDocument As System.Drawing.Printing.PrintDocument
     Friend WithEvents SummaryDocument As System.Drawing.Printing.PrintDocument
-    Friend WithEvents ExportMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolbarSeparatorSeven As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents OpenMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuSeparatorOne As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents HelpMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuSeparatorTwo As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents QuitMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuSeparatorThree As System.Windows.Forms.ToolStripSeparator
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MainMenu = New System.Windows.Forms.MenuStrip()
-        Me.ExportMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CollapseMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._fileMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._openMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PrintMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PasteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.LockMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UnlockMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReloadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.AboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me._exitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._toolsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._optionsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._englishMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._spanishMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._italianMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._helpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._aboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripHost = New System.Windows.Forms.ToolStripContainer()
         Me.ContextToolbar = New System.Windows.Forms.ToolStrip()
         Me.DeleteButton = New System.Windows.Forms.ToolStripButton()
@@ -89,11 +84,11 @@ Partial NotInheritable Class MainForm
         Me.ExportButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorFive = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewSplitButton = New System.Windows.Forms.ToolStripSplitButton()
-        Me.AboutMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me._printListAboveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
-        Me.QuitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._previewAboveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
-        Me.OpenMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me._pageSetupAboveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusToolbar = New System.Windows.Forms.ToolStrip()
         Me.StatusMessageLabel = New System.Windows.Forms.ToolStripLabel()
         Me.SaveButton = New System.Windows.Forms.ToolStripButton()
@@ -124,18 +119,18 @@ Partial NotInheritable Class MainForm
         Me.ZoomButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorSix = New System.Windows.Forms.ToolStripSeparator()
         Me.ExportSplitButton = New System.Windows.Forms.ToolStripSplitButton()
-        Me.ExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._printListBelowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolbarSeparatorSeven = New System.Windows.Forms.ToolStripSeparator()
-        Me.OpenMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._previewBelowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
-        Me.HelpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._pageSetupBelowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ObjectList = New System.Windows.Forms.ListView()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.RowContextMenu = New System.Windows.Forms.ContextMenuStrip()
         Me.SettingsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SecondSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.ExitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._renameTableMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ThirdSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -159,15 +154,15 @@ Partial NotInheritable Class MainForm
         '
         'MainMenu: File, Tools > Options > languages, Help
         '
-        Me.ExportMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CollapseMenuItem, Me.ExportSeparator, Me.ToolsMenuItem})
-        Me.PasteMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LockMenuItem, Me.UnlockMenuItem, Me.ReloadMenuItem})
-        Me.PrintMenuItem.DropDownItems.Add(Me.PasteMenuItem)
-        Me.AboutMenuItem.DropDownItems.Add(Me.HelpMenuItem2)
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportMenuItem2, Me.PrintMenuItem, Me.AboutMenuItem})
+        Me._fileMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._openMenuItem, Me.ExportSeparator, Me._exitMenuItem})
+        Me._optionsMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._englishMenuItem, Me._spanishMenuItem, Me._italianMenuItem})
+        Me._toolsMenuItem.DropDownItems.Add(Me._optionsMenuItem)
+        Me._helpMenuItem.DropDownItems.Add(Me._aboutMenuItem)
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._fileMenuItem, Me._toolsMenuItem, Me._helpMenuItem})
         '
         'ContextToolbar: the tables toolstrip
         '
-        Me.ViewSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutMenuItem2, Me.MenuSeparatorTwo, Me.QuitMenuItem, Me.MenuSeparatorThree, Me.OpenMenuItem2})
+        Me.ViewSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._printListAboveMenuItem, Me.MenuSeparatorTwo, Me._previewAboveMenuItem, Me.MenuSeparatorThree, Me._pageSetupAboveMenuItem})
         Me.ContextToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DeleteButton, Me.EditButton, Me.NextButton, Me.CopyButton, Me.ToolbarSeparatorTwo, Me.RefreshButton, Me.ExportButton, Me.ToolbarSeparatorFive, Me.ViewSplitButton})
         '
         'StatusToolbar: the view toolstrip
@@ -213,7 +208,7 @@ Partial NotInheritable Class MainForm
         'MainToolbar, ObjectList and StatusLabel: the records of the related table
         '
         Me.FilterCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ExportSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportMenuItem, Me.ToolbarSeparatorSeven, Me.OpenMenuItem, Me.MenuSeparatorOne, Me.HelpMenuItem})
+        Me.ExportSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._printListBelowMenuItem, Me.ToolbarSeparatorSeven, Me._previewBelowMenuItem, Me.MenuSeparatorOne, Me._pageSetupBelowMenuItem})
         Me.MainToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarLabel, Me.FilterCombo, Me.SearchBox, Me.AddButton, Me.ToolbarSeparatorThree, Me.PreviewButton, Me.SettingsButton, Me.CloseButton, Me.ToolbarSeparatorFour, Me.ZoomButton, Me.ToolbarSeparatorSix, Me.ExportSplitButton})
         Me.ObjectList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ObjectList.View = System.Windows.Forms.View.Details
@@ -235,7 +230,7 @@ Partial NotInheritable Class MainForm
         '
         'The three context menus
         '
-        Me.RowContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsMenuItem, Me.ImportMenuItem, Me.SecondSeparator, Me.ExitMenuItem, Me.UndoMenuItem, Me.ThirdSeparator, Me.ViewMenuItem, Me.ZoomMenuItem})
+        Me.RowContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsMenuItem, Me.ImportMenuItem, Me.SecondSeparator, Me._renameTableMenuItem, Me.UndoMenuItem, Me.ThirdSeparator, Me.ViewMenuItem, Me.ZoomMenuItem})
         Me.ListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SortMenuItem, Me.ColumnMenuItem, Me.GroupMenuItem})
         Me.TreeContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FilterMenuItem, Me.ShowMenuItem, Me.HideMenuItem, Me.ViewSeparator, Me.ExpandMenuItem})
         '

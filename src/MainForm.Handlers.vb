@@ -427,7 +427,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'PRINT BUTTON MENU ITEM
-    Private Sub PrintSecondDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles ExportMenuItem.Click
+    Private Sub PrintSecondDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles _printListBelowMenuItem.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PreviewSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem.Click
+    Private Sub PreviewSecondDocument(ByVal sender As Object, ByVal e As EventArgs) Handles _previewBelowMenuItem.Click
         Try
 
             PreviewDialog.Document = SummaryDocument
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PrintFirstDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles AboutMenuItem2.Click
+    Private Sub PrintFirstDocumentFromMenu(ByVal sender As Object, ByVal e As EventArgs) Handles _printListAboveMenuItem.Click
         Try
 
             Dim dialog As PrintDialog = PrinterDialog
@@ -475,7 +475,7 @@ Partial Public NotInheritable Class MainForm
 
         End Try
     End Sub
-    Private Sub PreviewFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles QuitMenuItem.Click
+    Private Sub PreviewFirstDocument(ByVal sender As Object, ByVal e As EventArgs) Handles _previewAboveMenuItem.Click
         Try
 
             PreviewDialog.Document = ReportDocument
@@ -505,16 +505,16 @@ Partial Public NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub PageSetupBelowClick(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem.Click
+    Private Sub PageSetupBelowClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pageSetupBelowMenuItem.Click
         ShowPageSetup()
     End Sub
-    Private Sub PageSetupAboveClick(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenuItem2.Click
+    Private Sub PageSetupAboveClick(ByVal sender As Object, ByVal e As EventArgs) Handles _pageSetupAboveMenuItem.Click
         ShowPageSetup()
     End Sub
-    Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolsMenuItem.Click
+    Private Sub ExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles _exitMenuItem.Click
         Close()
     End Sub
-    Private Sub OpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles CollapseMenuItem.Click
+    Private Sub OpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles _openMenuItem.Click
         If AppState._selectedIndex > 0 Then
             MsgBox(Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(13))) & StringLookup.GetString(ChrW(19) & ChrW(31)) & Localizer.GetText(StringLookup.GetString("VROPLLV]VSZ`\PQKVQJ^MZ")) & StringLookup.GetString(ChrW(17)) & Environment.NewLine & Environment.NewLine & Localizer.GetText(StringLookup.GetString("[PR^Q[^" & ChrW(15) & ChrW(14) & ChrW(12))) & StringLookup.GetString(ChrW(31)) & Localizer.GetText(StringLookup.GetString("MV^IIV^MZ`OMPXM^RR^")) & StringLookup.GetString(ChrW(17)), MsgBoxStyle.OkOnly, StringLookup.GetString(""))
         Else
@@ -533,7 +533,7 @@ Partial Public NotInheritable Class MainForm
         If e.Button = Windows.Forms.MouseButtons.Right Then
             SettingsMenuItem.Enabled = DeleteButton.Enabled
             ImportMenuItem.Enabled = EditButton.Enabled
-            ExitMenuItem.Enabled = NextButton.Enabled
+            _renameTableMenuItem.Enabled = NextButton.Enabled
             UndoMenuItem.Enabled = CopyButton.Enabled
             ViewMenuItem.Enabled = RefreshButton.Enabled
             ZoomMenuItem.Enabled = ExportButton.Enabled
@@ -546,7 +546,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub EditTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click, EditButton.Click
         EditTable()
     End Sub
-    Private Sub RenameTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click, NextButton.Click
+    Private Sub RenameTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles _renameTableMenuItem.Click, NextButton.Click
         RenameTable()
     End Sub
     Private Sub DeleteTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, CopyButton.Click
@@ -597,7 +597,7 @@ Partial Public NotInheritable Class MainForm
         NewFieldAndLink()
     End Sub
 
-    Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpMenuItem2.Click
+    Private Sub ShowAboutDialog(ByVal sender As Object, ByVal e As EventArgs) Handles _aboutMenuItem.Click
 
         Dim dialog As New AboutForm2
 
@@ -607,15 +607,15 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub EnglishClick(ByVal sender As Object, ByVal e As EventArgs) Handles LockMenuItem.Click
+    Private Sub EnglishClick(ByVal sender As Object, ByVal e As EventArgs) Handles _englishMenuItem.Click
         AppState._language = StringLookup.GetString("ZQX")
         ApplyLanguage()
     End Sub
-    Private Sub SpanishClick(ByVal sender As Object, ByVal e As EventArgs) Handles UnlockMenuItem.Click
+    Private Sub SpanishClick(ByVal sender As Object, ByVal e As EventArgs) Handles _spanishMenuItem.Click
         AppState._language = StringLookup.GetString("ZLO")
         ApplyLanguage()
     End Sub
-    Private Sub ItalianClick(ByVal sender As Object, ByVal e As EventArgs) Handles ReloadMenuItem.Click
+    Private Sub ItalianClick(ByVal sender As Object, ByVal e As EventArgs) Handles _italianMenuItem.Click
         AppState._language = StringLookup.GetString("VK^")
         ApplyLanguage()
     End Sub

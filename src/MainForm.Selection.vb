@@ -3,24 +3,16 @@ Imports System.Data.SQLite
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents OpenMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExportMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExportSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PasteMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RenameMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RefreshMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SearchMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FirstSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents HelpMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RowContextMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents SettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UndoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SecondSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ThirdSeparator As System.Windows.Forms.ToolStripSeparator
@@ -36,10 +28,6 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents HideMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ExpandMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CollapseMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LockMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UnlockMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReloadMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusLabel As System.Windows.Forms.Label
     Friend WithEvents InfoLabel As System.Windows.Forms.Label
 

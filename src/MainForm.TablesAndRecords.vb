@@ -160,22 +160,22 @@ Partial Public NotInheritable Class MainForm
 
     'CAPTIONS IN THE CHOSEN LANGUAGE, THEN THE OPEN ARCHIVE AGAIN
     Private Sub ApplyLanguage()
-        ExportMenuItem2.Text = Localizer.Translate("File")
-        CollapseMenuItem.Text = Localizer.Translate("Open")
-        ToolsMenuItem.Text = Localizer.Translate("Exit")
-        PrintMenuItem.Text = Localizer.Translate("Tools")
-        PasteMenuItem.Text = Localizer.Translate("Options")
-        LockMenuItem.Text = Localizer.Translate("English")
-        UnlockMenuItem.Text = Localizer.Translate("Spanish")
-        ReloadMenuItem.Text = Localizer.Translate("Italian")
-        AboutMenuItem.Text = Localizer.Translate("Help")
-        HelpMenuItem2.Text = Localizer.Translate("About")
+        _fileMenuItem.Text = Localizer.Translate("File")
+        _openMenuItem.Text = Localizer.Translate("Open")
+        _exitMenuItem.Text = Localizer.Translate("Exit")
+        _toolsMenuItem.Text = Localizer.Translate("Tools")
+        _optionsMenuItem.Text = Localizer.Translate("Options")
+        _englishMenuItem.Text = Localizer.Translate("English")
+        _spanishMenuItem.Text = Localizer.Translate("Spanish")
+        _italianMenuItem.Text = Localizer.Translate("Italian")
+        _helpMenuItem.Text = Localizer.Translate("Help")
+        _aboutMenuItem.Text = Localizer.Translate("About")
         DeleteButton.Text = Localizer.Translate("New table")
         SettingsMenuItem.Text = DeleteButton.Text
         EditButton.Text = Localizer.Translate("Edit table")
         ImportMenuItem.Text = EditButton.Text
         NextButton.Text = Localizer.Translate("Rename table")
-        ExitMenuItem.Text = NextButton.Text
+        _renameTableMenuItem.Text = NextButton.Text
         CopyButton.Text = Localizer.Translate("Delete table")
         UndoMenuItem.Text = CopyButton.Text
         RefreshButton.Text = Localizer.Translate("New table link")
@@ -184,12 +184,12 @@ Partial Public NotInheritable Class MainForm
         ZoomMenuItem.Text = ExportButton.Text
         ViewSplitButton.Text = Localizer.Translate("Print")
         ExportSplitButton.Text = ViewSplitButton.Text
-        AboutMenuItem2.Text = Localizer.Translate("Print list")
-        ExportMenuItem.Text = AboutMenuItem2.Text
-        QuitMenuItem.Text = Localizer.Translate("Preview")
-        OpenMenuItem.Text = QuitMenuItem.Text
-        OpenMenuItem2.Text = Localizer.Translate("Page setup")
-        HelpMenuItem.Text = OpenMenuItem2.Text
+        _printListAboveMenuItem.Text = Localizer.Translate("Print list")
+        _printListBelowMenuItem.Text = _printListAboveMenuItem.Text
+        _previewAboveMenuItem.Text = Localizer.Translate("Preview")
+        _previewBelowMenuItem.Text = _previewAboveMenuItem.Text
+        _pageSetupAboveMenuItem.Text = Localizer.Translate("Page setup")
+        _pageSetupBelowMenuItem.Text = _pageSetupAboveMenuItem.Text
         StatusMessageLabel.Text = Localizer.Translate("View")
         SaveButton.Text = Localizer.Translate("Icons")
         UndoButton.Text = Localizer.Translate("Small icons (groups)")

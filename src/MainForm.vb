@@ -80,12 +80,16 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _pageSetupAboveMenuItem As ToolStripMenuItem
     Friend WithEvents _fileMenuItem As ToolStripMenuItem
     Friend WithEvents _fileSeparator As ToolStripSeparator
+    Friend WithEvents _exitMenuItem As ToolStripMenuItem
+    Friend WithEvents _toolsMenuItem As ToolStripMenuItem
     Friend WithEvents _customizeMenuItem As ToolStripMenuItem
     Friend WithEvents _optionsMenuItem As ToolStripMenuItem
     Friend WithEvents _generalMenuItem As ToolStripMenuItem
     Friend WithEvents _contentsMenuItem As ToolStripMenuItem
     Friend WithEvents _indexMenuItem As ToolStripMenuItem
     Friend WithEvents _helpSeparator As ToolStripSeparator
+    Friend WithEvents _aboutMenuItem As ToolStripMenuItem
+    Friend WithEvents _helpMenuItem As ToolStripMenuItem
     Friend WithEvents _tableContextMenu As ContextMenuStrip
     Friend WithEvents _newTableMenuItem As ToolStripMenuItem
     Friend WithEvents _editTableMenuItem As ToolStripMenuItem
@@ -105,6 +109,7 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _editElementRecordMenuItem As ToolStripMenuItem
     Friend WithEvents _elementMenuSeparator As ToolStripSeparator
     Friend WithEvents _newFieldAndLinkMenuItem As ToolStripMenuItem
+    Friend WithEvents _openMenuItem As ToolStripMenuItem
     Friend WithEvents _englishMenuItem As ToolStripMenuItem
     Friend WithEvents _spanishMenuItem As ToolStripMenuItem
     Friend WithEvents _italianMenuItem As ToolStripMenuItem

@@ -6,13 +6,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub LanguageItemsSwitchTheCaptions()
         Using form As MainForm = Archive.ShowForm()
-            form.UnlockMenuItem.PerformClick()
-            Assert.Equal({"Archivo", "Nueva tabla", "Nueva tabla", "Imprimir"}, {form.ExportMenuItem2.Text, form.DeleteButton.Text, form.SettingsMenuItem.Text, form.ExportSplitButton.Text})
+            form._spanishMenuItem.PerformClick()
+            Assert.Equal({"Archivo", "Nueva tabla", "Nueva tabla", "Imprimir"}, {form._fileMenuItem.Text, form.DeleteButton.Text, form.SettingsMenuItem.Text, form.ExportSplitButton.Text})
             Assert.Equal("K^^`", Localizer.Translate("K^^`"))
-            form.ReloadMenuItem.PerformClick()
-            Assert.Equal({"Strumenti", "Nuova tabella", "Elenco"}, {form.PrintMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
-            form.LockMenuItem.PerformClick()
-            Assert.Equal({"Tools", "New table", "List"}, {form.PrintMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
+            form._italianMenuItem.PerformClick()
+            Assert.Equal({"Strumenti", "Nuova tabella", "Elenco"}, {form._toolsMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
+            form._englishMenuItem.PerformClick()
+            Assert.Equal({"Tools", "New table", "List"}, {form._toolsMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
         End Using
     End Sub
 
@@ -168,10 +168,10 @@ Public Class MainWindowTests
     <Fact>
     Public Sub OpenAsksForTheArchiveAndGoesOnIntoLoadEntries()
         Using form As MainForm = Archive.ShowForm()
-            Archive.Answering(AddressOf Archive.Cancel, Sub() form.CollapseMenuItem.PerformClick())
+            Archive.Answering(AddressOf Archive.Cancel, Sub() form._openMenuItem.PerformClick())
             Assert.Equal("", AppState._archivePath)
             Dim path As String = IO.Path.GetTempFileName()
-            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing(path), Sub() form.CollapseMenuItem.PerformClick()))
+            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing(path), Sub() form._openMenuItem.PerformClick()))
             Assert.Equal(path, AppState._archivePath)
         End Using
     End Sub
@@ -183,9 +183,9 @@ Public Class MainWindowTests
             Archive.Answering(Sub(dialog)
                                   shown = dialog.GetType().Name
                                   Archive.Cancel(dialog)
-                              End Sub, Sub() form.HelpMenuItem2.PerformClick())
+                              End Sub, Sub() form._aboutMenuItem.PerformClick())
             Assert.Equal("AboutForm2", shown)
-            form.ToolsMenuItem.PerformClick()
+            form._exitMenuItem.PerformClick()
             Assert.True(form.IsDisposed)
         End Using
     End Sub

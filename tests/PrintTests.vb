@@ -82,10 +82,10 @@ Public Class PrintTests
                                   Dim orientation As Control = dialog.Controls.OfType(Of GroupBox)().First(Function(box) box.Text = "Orientation")
                                   orientation.Controls.OfType(Of RadioButton)().First(Function(button) button.Text.Replace("&", "") = "Landscape").Checked = True
                                   Archive.Accept(dialog)
-                              End Sub, Sub() form.OpenMenuItem2.PerformClick())
+                              End Sub, Sub() form._pageSetupAboveMenuItem.PerformClick())
             Assert.True(form.ReportDocument.DefaultPageSettings.Landscape)
             Assert.True(form.SummaryDocument.DefaultPageSettings.Landscape)
-            Archive.Answering(AddressOf Archive.Cancel, Sub() form.HelpMenuItem.PerformClick())
+            Archive.Answering(AddressOf Archive.Cancel, Sub() form._pageSetupBelowMenuItem.PerformClick())
             Assert.True(form.SummaryDocument.DefaultPageSettings.Landscape)
         End Using
     End Sub
@@ -107,11 +107,11 @@ Public Class PrintTests
                                   End If
                               End Sub, Sub()
                                            form.ViewSplitButton.PerformButtonClick()
-                                           form.AboutMenuItem2.PerformClick()
-                                           form.QuitMenuItem.PerformClick()
+                                           form._printListAboveMenuItem.PerformClick()
+                                           form._previewAboveMenuItem.PerformClick()
                                            form.ExportSplitButton.PerformButtonClick()
-                                           form.ExportMenuItem.PerformClick()
-                                           form.OpenMenuItem.PerformClick()
+                                           form._printListBelowMenuItem.PerformClick()
+                                           form._previewBelowMenuItem.PerformClick()
                                        End Sub)
             Assert.Equal({"Print above", "Print above", "Preview above", "Print below", "Print below", "Preview below"}, shown)
         End Using
