@@ -22,20 +22,9 @@ Partial NotInheritable Class MainForm
     Friend WithEvents ToolbarSeparatorOne As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents AddButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents SearchBox As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents DeleteButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents EditButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents CopyButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarSeparatorTwo As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents RefreshButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ExportButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ImportButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PrintButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarSeparatorThree As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents PreviewButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents SettingsButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents HelpButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents CloseButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents NextButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents StatusMessageLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents StatusToolbar As System.Windows.Forms.ToolStrip
     Friend WithEvents SaveButton As System.Windows.Forms.ToolStripButton
@@ -44,7 +33,6 @@ Partial NotInheritable Class MainForm
     Friend WithEvents FindButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents IconList As System.Windows.Forms.ImageList
     Friend WithEvents ToolbarSeparatorFour As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ZoomButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarSeparatorFive As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ViewSplitButton As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents ToolbarSeparatorSix As System.Windows.Forms.ToolStripSeparator
@@ -75,13 +63,13 @@ Partial NotInheritable Class MainForm
         Me._aboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripHost = New System.Windows.Forms.ToolStripContainer()
         Me.ContextToolbar = New System.Windows.Forms.ToolStrip()
-        Me.DeleteButton = New System.Windows.Forms.ToolStripButton()
+        Me._newTableButton = New System.Windows.Forms.ToolStripButton()
         Me.EditButton = New System.Windows.Forms.ToolStripButton()
-        Me.NextButton = New System.Windows.Forms.ToolStripButton()
-        Me.CopyButton = New System.Windows.Forms.ToolStripButton()
+        Me._renameTableButton = New System.Windows.Forms.ToolStripButton()
+        Me._deleteTableButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
-        Me.RefreshButton = New System.Windows.Forms.ToolStripButton()
-        Me.ExportButton = New System.Windows.Forms.ToolStripButton()
+        Me._newTableLinkButton = New System.Windows.Forms.ToolStripButton()
+        Me._deleteTableLinkButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorFive = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewSplitButton = New System.Windows.Forms.ToolStripSplitButton()
         Me._printListAboveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -102,9 +90,9 @@ Partial NotInheritable Class MainForm
         Me.FilterBox = New System.Windows.Forms.ToolStripTextBox()
         Me.OpenButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
-        Me.ImportButton = New System.Windows.Forms.ToolStripButton()
-        Me.HelpButton = New System.Windows.Forms.ToolStripButton()
-        Me.PrintButton = New System.Windows.Forms.ToolStripButton()
+        Me._newRecordButton = New System.Windows.Forms.ToolStripButton()
+        Me._editRecordButton = New System.Windows.Forms.ToolStripButton()
+        Me._deleteRecordButton = New System.Windows.Forms.ToolStripButton()
         Me.TableList = New System.Windows.Forms.ListView()
         Me.MainToolbar = New System.Windows.Forms.ToolStrip()
         Me.ToolbarLabel = New System.Windows.Forms.ToolStripLabel()
@@ -112,11 +100,11 @@ Partial NotInheritable Class MainForm
         Me.SearchBox = New System.Windows.Forms.ToolStripTextBox()
         Me.AddButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
-        Me.PreviewButton = New System.Windows.Forms.ToolStripButton()
-        Me.SettingsButton = New System.Windows.Forms.ToolStripButton()
-        Me.CloseButton = New System.Windows.Forms.ToolStripButton()
+        Me._newElementLinkButton = New System.Windows.Forms.ToolStripButton()
+        Me._deleteElementLinkButton = New System.Windows.Forms.ToolStripButton()
+        Me._editElementRecordButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorFour = New System.Windows.Forms.ToolStripSeparator()
-        Me.ZoomButton = New System.Windows.Forms.ToolStripButton()
+        Me._newFieldAndLinkButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarSeparatorSix = New System.Windows.Forms.ToolStripSeparator()
         Me.ExportSplitButton = New System.Windows.Forms.ToolStripSplitButton()
         Me._printListBelowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -163,7 +151,7 @@ Partial NotInheritable Class MainForm
         'ContextToolbar: the tables toolstrip
         '
         Me.ViewSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._printListAboveMenuItem, Me.MenuSeparatorTwo, Me._previewAboveMenuItem, Me.MenuSeparatorThree, Me._pageSetupAboveMenuItem})
-        Me.ContextToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DeleteButton, Me.EditButton, Me.NextButton, Me.CopyButton, Me.ToolbarSeparatorTwo, Me.RefreshButton, Me.ExportButton, Me.ToolbarSeparatorFive, Me.ViewSplitButton})
+        Me.ContextToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._newTableButton, Me.EditButton, Me._renameTableButton, Me._deleteTableButton, Me.ToolbarSeparatorTwo, Me._newTableLinkButton, Me._deleteTableLinkButton, Me.ToolbarSeparatorFive, Me.ViewSplitButton})
         '
         'StatusToolbar: the view toolstrip
         '
@@ -192,7 +180,7 @@ Partial NotInheritable Class MainForm
         '
         'SecondaryToolbar and TableList: the records of the chosen table
         '
-        Me.SecondaryToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FilterBox, Me.OpenButton, Me.ToolbarSeparatorOne, Me.ImportButton, Me.HelpButton, Me.PrintButton})
+        Me.SecondaryToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FilterBox, Me.OpenButton, Me.ToolbarSeparatorOne, Me._newRecordButton, Me._editRecordButton, Me._deleteRecordButton})
         Me.TableList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableList.View = System.Windows.Forms.View.Details
         Me.TableList.FullRowSelect = True
@@ -209,7 +197,7 @@ Partial NotInheritable Class MainForm
         '
         Me.FilterCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ExportSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._printListBelowMenuItem, Me.ToolbarSeparatorSeven, Me._previewBelowMenuItem, Me.MenuSeparatorOne, Me._pageSetupBelowMenuItem})
-        Me.MainToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarLabel, Me.FilterCombo, Me.SearchBox, Me.AddButton, Me.ToolbarSeparatorThree, Me.PreviewButton, Me.SettingsButton, Me.CloseButton, Me.ToolbarSeparatorFour, Me.ZoomButton, Me.ToolbarSeparatorSix, Me.ExportSplitButton})
+        Me.MainToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarLabel, Me.FilterCombo, Me.SearchBox, Me.AddButton, Me.ToolbarSeparatorThree, Me._newElementLinkButton, Me._deleteElementLinkButton, Me._editElementRecordButton, Me.ToolbarSeparatorFour, Me._newFieldAndLinkButton, Me.ToolbarSeparatorSix, Me.ExportSplitButton})
         Me.ObjectList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ObjectList.View = System.Windows.Forms.View.Details
         Me.ObjectList.FullRowSelect = True
@@ -224,7 +212,7 @@ Partial NotInheritable Class MainForm
         '
         'Nothing is chosen yet
         '
-        For Each item As System.Windows.Forms.ToolStripItem In New System.Windows.Forms.ToolStripItem() {Me.EditButton, Me.NextButton, Me.CopyButton, Me.RefreshButton, Me.ExportButton, Me.ViewSplitButton, Me.FilterBox, Me.OpenButton, Me.ImportButton, Me.HelpButton, Me.PrintButton, Me.SearchBox, Me.AddButton, Me.PreviewButton, Me.SettingsButton, Me.CloseButton, Me.ZoomButton, Me.ExportSplitButton}
+        For Each item As System.Windows.Forms.ToolStripItem In New System.Windows.Forms.ToolStripItem() {Me.EditButton, Me._renameTableButton, Me._deleteTableButton, Me._newTableLinkButton, Me._deleteTableLinkButton, Me.ViewSplitButton, Me.FilterBox, Me.OpenButton, Me._newRecordButton, Me._editRecordButton, Me._deleteRecordButton, Me.SearchBox, Me.AddButton, Me._newElementLinkButton, Me._deleteElementLinkButton, Me._editElementRecordButton, Me._newFieldAndLinkButton, Me.ExportSplitButton}
             item.Enabled = False
         Next
         '

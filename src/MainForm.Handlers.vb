@@ -531,69 +531,69 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub TablesListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ResultList.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            SettingsMenuItem.Enabled = DeleteButton.Enabled
+            SettingsMenuItem.Enabled = _newTableButton.Enabled
             ImportMenuItem.Enabled = EditButton.Enabled
-            _renameTableMenuItem.Enabled = NextButton.Enabled
-            UndoMenuItem.Enabled = CopyButton.Enabled
-            ViewMenuItem.Enabled = RefreshButton.Enabled
-            ZoomMenuItem.Enabled = ExportButton.Enabled
+            _renameTableMenuItem.Enabled = _renameTableButton.Enabled
+            UndoMenuItem.Enabled = _deleteTableButton.Enabled
+            ViewMenuItem.Enabled = _newTableLinkButton.Enabled
+            ZoomMenuItem.Enabled = _deleteTableLinkButton.Enabled
             RowContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub NewTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click, DeleteButton.Click
+    Private Sub NewTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenuItem.Click, _newTableButton.Click
         NewTable()
     End Sub
     Private Sub EditTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles ImportMenuItem.Click, EditButton.Click
         EditTable()
     End Sub
-    Private Sub RenameTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles _renameTableMenuItem.Click, NextButton.Click
+    Private Sub RenameTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles _renameTableMenuItem.Click, _renameTableButton.Click
         RenameTable()
     End Sub
-    Private Sub DeleteTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, CopyButton.Click
+    Private Sub DeleteTableClick(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, _deleteTableButton.Click
         DeleteTable()
     End Sub
-    Private Sub NewTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click, RefreshButton.Click
+    Private Sub NewTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ViewMenuItem.Click, _newTableLinkButton.Click
         NewTableLink()
     End Sub
-    Private Sub DeleteTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click, ExportButton.Click
+    Private Sub DeleteTableLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ZoomMenuItem.Click, _deleteTableLinkButton.Click
         DeleteTableLink()
     End Sub
     Private Sub MainListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TableList.MouseUp
-        If e.Button = Windows.Forms.MouseButtons.Right And ImportButton.Enabled Then
-            SortMenuItem.Enabled = ImportButton.Enabled
-            GroupMenuItem.Enabled = PrintButton.Enabled
-            ColumnMenuItem.Enabled = HelpButton.Enabled
+        If e.Button = Windows.Forms.MouseButtons.Right And _newRecordButton.Enabled Then
+            SortMenuItem.Enabled = _newRecordButton.Enabled
+            GroupMenuItem.Enabled = _deleteRecordButton.Enabled
+            ColumnMenuItem.Enabled = _editRecordButton.Enabled
             ListContextMenu.Show(Control.MousePosition)
         End If
     End Sub
     Private Sub RelatedListMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ObjectList.MouseUp
-        If e.Button = Windows.Forms.MouseButtons.Right And PreviewButton.Enabled Then
-            FilterMenuItem.Enabled = PreviewButton.Enabled
-            ShowMenuItem.Enabled = SettingsButton.Enabled
-            HideMenuItem.Enabled = CloseButton.Enabled
-            ExpandMenuItem.Enabled = ZoomButton.Enabled
+        If e.Button = Windows.Forms.MouseButtons.Right And _newElementLinkButton.Enabled Then
+            FilterMenuItem.Enabled = _newElementLinkButton.Enabled
+            ShowMenuItem.Enabled = _deleteElementLinkButton.Enabled
+            HideMenuItem.Enabled = _editElementRecordButton.Enabled
+            ExpandMenuItem.Enabled = _newFieldAndLinkButton.Enabled
             TreeContextMenu.Show(Control.MousePosition)
         End If
     End Sub
-    Private Sub NewRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click, ImportButton.Click
+    Private Sub NewRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles SortMenuItem.Click, _newRecordButton.Click
         NewRecord()
     End Sub
-    Private Sub DeleteRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click, PrintButton.Click
+    Private Sub DeleteRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles GroupMenuItem.Click, _deleteRecordButton.Click
         DeleteRecord()
     End Sub
-    Private Sub EditRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click, HelpButton.Click
+    Private Sub EditRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnMenuItem.Click, _editRecordButton.Click
         EditRecord()
     End Sub
-    Private Sub NewElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click, PreviewButton.Click
+    Private Sub NewElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles FilterMenuItem.Click, _newElementLinkButton.Click
         NewElementLink()
     End Sub
-    Private Sub DeleteElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click, SettingsButton.Click
+    Private Sub DeleteElementLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ShowMenuItem.Click, _deleteElementLinkButton.Click
         DeleteElementLink()
     End Sub
-    Private Sub EditElementRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click, CloseButton.Click
+    Private Sub EditElementRecordClick(ByVal sender As Object, ByVal e As EventArgs) Handles HideMenuItem.Click, _editElementRecordButton.Click
         EditElementRecord()
     End Sub
-    Private Sub NewFieldAndLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click, ZoomButton.Click
+    Private Sub NewFieldAndLinkClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandMenuItem.Click, _newFieldAndLinkButton.Click
         NewFieldAndLink()
     End Sub
 

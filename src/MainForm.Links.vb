@@ -82,7 +82,7 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub NewElementLink()
 
-        If PreviewButton.Enabled Then
+        If _newElementLinkButton.Enabled Then
 
             _currentRelationName = Trim(_currentRelationName)
             _currentCode = Trim(_currentCode)
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub DeleteElementLink()
-        If SettingsButton.Enabled And ObjectList.SelectedIndices.Count = 1 Then
+        If _deleteElementLinkButton.Enabled And ObjectList.SelectedIndices.Count = 1 Then
             Dim confirmed As Boolean = AppState.ConfirmAction(Localizer.Translate(StringLookup.GetText("[PR^Q[^" & Chr(15) & Chr(15) & Chr(13))), Me.Location, Me.Size)
             If confirmed Then
                 _currentRelationName = Trim(_currentRelationName)
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub NewFieldAndLink()
 
-        If ZoomButton.Enabled Then
+        If _newFieldAndLinkButton.Enabled Then
 
             Dim newId As Integer
             Dim lastId As Integer = 0
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class MainForm
 
         If Not AppState._isBusy Then
             AppState._isBusy = True
-            If RefreshButton.Enabled Then
+            If _newTableLinkButton.Enabled Then
                 Dim targetId, tableIndex As Integer
                 Dim code As String = Trim(_currentCode)
                 tableIndex = _currentTableIndex
@@ -279,7 +279,7 @@ Partial Public NotInheritable Class MainForm
 
         If Not AppState._isBusy Then
             AppState._isBusy = True
-            If ExportButton.Enabled Then
+            If _deleteTableLinkButton.Enabled Then
                 Dim targetId, tableIndex As Integer
                 Dim code As String = Trim(_currentCode)
                 tableIndex = _currentTableIndex

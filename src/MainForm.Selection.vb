@@ -128,7 +128,7 @@ Partial Public NotInheritable Class MainForm
         TableList.ListViewItemSorter = New ListViewColumnSorter(0, SortOrder.Ascending)
 
         If ResultList.SelectedIndices.Count > 0 Then
-            ImportButton.Enabled = False
+            _newRecordButton.Enabled = False
             ViewSplitButton.Enabled = False
             ToolbarLabel.Image = My.Resources.frecce02bn
 
@@ -145,38 +145,38 @@ Partial Public NotInheritable Class MainForm
             Select Case Microsoft.VisualBasic.Left(Me._currentCode, 4)
                 Case StringLookup.Decode("K^^`"), StringLookup.Decode("K]^`")
                     EditButton.Enabled = True
-                    NextButton.Enabled = True
-                    CopyButton.Enabled = True
-                    RefreshButton.Enabled = True
-                    ExportButton.Enabled = True
-                    ImportButton.Enabled = True
+                    _renameTableButton.Enabled = True
+                    _deleteTableButton.Enabled = True
+                    _newTableLinkButton.Enabled = True
+                    _deleteTableLinkButton.Enabled = True
+                    _newRecordButton.Enabled = True
                     ViewSplitButton.Enabled = True
                     ToolbarLabel.Image = My.Resources.frecce02ani
                 Case StringLookup.Decode("K^\`"), StringLookup.Decode("K]\`")
                     EditButton.Enabled = False
-                    NextButton.Enabled = True
-                    CopyButton.Enabled = True
-                    RefreshButton.Enabled = False
-                    ExportButton.Enabled = False
-                    ImportButton.Enabled = True
+                    _renameTableButton.Enabled = True
+                    _deleteTableButton.Enabled = True
+                    _newTableLinkButton.Enabled = False
+                    _deleteTableLinkButton.Enabled = False
+                    _newRecordButton.Enabled = True
                     ViewSplitButton.Enabled = True
                     ToolbarLabel.Image = My.Resources.frecce02bn
                 Case StringLookup.Decode("K^K`"), StringLookup.Decode("K]K`")
                     EditButton.Enabled = False
-                    NextButton.Enabled = False
-                    CopyButton.Enabled = False
-                    RefreshButton.Enabled = False
-                    ExportButton.Enabled = False
-                    ImportButton.Enabled = True
+                    _renameTableButton.Enabled = False
+                    _deleteTableButton.Enabled = False
+                    _newTableLinkButton.Enabled = False
+                    _deleteTableLinkButton.Enabled = False
+                    _newRecordButton.Enabled = True
                     ViewSplitButton.Enabled = True
                     ToolbarLabel.Image = My.Resources.frecce02bn
                 Case Else
                     EditButton.Enabled = False
-                    NextButton.Enabled = False
-                    CopyButton.Enabled = False
-                    RefreshButton.Enabled = False
-                    ExportButton.Enabled = False
-                    ImportButton.Enabled = False
+                    _renameTableButton.Enabled = False
+                    _deleteTableButton.Enabled = False
+                    _newTableLinkButton.Enabled = False
+                    _deleteTableLinkButton.Enabled = False
+                    _newRecordButton.Enabled = False
                     ViewSplitButton.Enabled = False
                     ToolbarLabel.Image = My.Resources.frecce02bn
             End Select
@@ -189,11 +189,11 @@ Partial Public NotInheritable Class MainForm
             TableList.Columns.Clear()
 
             EditButton.Enabled = False
-            NextButton.Enabled = False
-            CopyButton.Enabled = False
-            RefreshButton.Enabled = False
-            ExportButton.Enabled = False
-            ImportButton.Enabled = False
+            _renameTableButton.Enabled = False
+            _deleteTableButton.Enabled = False
+            _newTableLinkButton.Enabled = False
+            _deleteTableLinkButton.Enabled = False
+            _newRecordButton.Enabled = False
             ViewSplitButton.Enabled = False
             ToolbarLabel.Image = My.Resources.frecce02bn
         End If
@@ -210,14 +210,14 @@ Partial Public NotInheritable Class MainForm
         StatusLabel.Visible = False
         If TableList.SelectedIndices.Count = 1 Then
             wInsEsclude = True
-            HelpButton.Enabled = True
-            PrintButton.Enabled = True
+            _editRecordButton.Enabled = True
+            _deleteRecordButton.Enabled = True
 
         Else
-            HelpButton.Enabled = False
-            PrintButton.Enabled = False
-            PreviewButton.Enabled = False
-            ZoomButton.Enabled = False
+            _editRecordButton.Enabled = False
+            _deleteRecordButton.Enabled = False
+            _newElementLinkButton.Enabled = False
+            _newFieldAndLinkButton.Enabled = False
             ExportSplitButton.Enabled = False
             StatusLabel.Text = Localizer.Translate(StringLookup.Decode("[PR^Q[^" & ChrW(15) & ChrW(12) & ChrW(10)))
             StatusLabel.Visible = True
@@ -225,18 +225,18 @@ Partial Public NotInheritable Class MainForm
         End If
 
         If ObjectList.SelectedIndices.Count = 1 Then
-            CloseButton.Enabled = True
-            SettingsButton.Enabled = True
+            _editElementRecordButton.Enabled = True
+            _deleteElementLinkButton.Enabled = True
 
         Else
-            CloseButton.Enabled = False
-            SettingsButton.Enabled = False
+            _editElementRecordButton.Enabled = False
+            _deleteElementLinkButton.Enabled = False
         End If
 
         If Trim(FilterCombo.Text) = StringLookup.Decode("") Then
 
-            PreviewButton.Enabled = False
-            ZoomButton.Enabled = False
+            _newElementLinkButton.Enabled = False
+            _newFieldAndLinkButton.Enabled = False
             ExportSplitButton.Enabled = False
 
             If StatusLabel.Text <> StringLookup.Decode("") Then
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class MainForm
 
         End If
 
-        If ImportButton.Enabled = False Then
+        If _newRecordButton.Enabled = False Then
             StatusLabel.Visible = False
         End If
 
@@ -265,8 +265,8 @@ Partial Public NotInheritable Class MainForm
         End Select
 
         If wInsEsclude And wAssPresente Then
-            PreviewButton.Enabled = True
-            ZoomButton.Enabled = True
+            _newElementLinkButton.Enabled = True
+            _newFieldAndLinkButton.Enabled = True
             ExportSplitButton.Enabled = True
         End If
 

@@ -7,12 +7,12 @@ Public Class MainWindowTests
     Public Sub LanguageItemsSwitchTheCaptions()
         Using form As MainForm = Archive.ShowForm()
             form._spanishMenuItem.PerformClick()
-            Assert.Equal({"Archivo", "Nueva tabla", "Nueva tabla", "Imprimir"}, {form._fileMenuItem.Text, form.DeleteButton.Text, form.SettingsMenuItem.Text, form.ExportSplitButton.Text})
+            Assert.Equal({"Archivo", "Nueva tabla", "Nueva tabla", "Imprimir"}, {form._fileMenuItem.Text, form._newTableButton.Text, form.SettingsMenuItem.Text, form.ExportSplitButton.Text})
             Assert.Equal("K^^`", Localizer.Translate("K^^`"))
             form._italianMenuItem.PerformClick()
-            Assert.Equal({"Strumenti", "Nuova tabella", "Elenco"}, {form._toolsMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
+            Assert.Equal({"Strumenti", "Nuova tabella", "Elenco"}, {form._toolsMenuItem.Text, form._newTableButton.Text, form.FindButton.Text})
             form._englishMenuItem.PerformClick()
-            Assert.Equal({"Tools", "New table", "List"}, {form._toolsMenuItem.Text, form.DeleteButton.Text, form.FindButton.Text})
+            Assert.Equal({"Tools", "New table", "List"}, {form._toolsMenuItem.Text, form._newTableButton.Text, form.FindButton.Text})
         End Using
     End Sub
 
@@ -50,18 +50,18 @@ Public Class MainWindowTests
     Public Sub ElementLinkButtonsNeedARecordAndARelation()
         Using form As MainForm = Archive.TwoTables()
             Assert.Equal({Archive.Second}, form.FilterCombo.Items.Cast(Of String)())
-            Assert.True(form.ImportButton.Enabled And form.EditButton.Enabled And form.FilterBox.Enabled)
+            Assert.True(form._newRecordButton.Enabled And form.EditButton.Enabled And form.FilterBox.Enabled)
             form.TableList.Items(0).Selected = True
-            Assert.True(form.HelpButton.Enabled And form.PrintButton.Enabled)
-            Assert.False(form.PreviewButton.Enabled Or form.ZoomButton.Enabled Or form.ExportSplitButton.Enabled)
+            Assert.True(form._editRecordButton.Enabled And form._deleteRecordButton.Enabled)
+            Assert.False(form._newElementLinkButton.Enabled Or form._newFieldAndLinkButton.Enabled Or form.ExportSplitButton.Enabled)
             form.FilterCombo.SelectedIndex = 0
             Assert.Equal(2, form.ObjectList.Items.Count)
-            Assert.True(form.PreviewButton.Enabled And form.ZoomButton.Enabled And form.ExportSplitButton.Enabled)
-            Assert.False(form.CloseButton.Enabled)
+            Assert.True(form._newElementLinkButton.Enabled And form._newFieldAndLinkButton.Enabled And form.ExportSplitButton.Enabled)
+            Assert.False(form._editElementRecordButton.Enabled)
             form.ObjectList.Items(0).Selected = True
-            Assert.True(form.CloseButton.Enabled And form.SettingsButton.Enabled)
+            Assert.True(form._editElementRecordButton.Enabled And form._deleteElementLinkButton.Enabled)
             form.TableList.Items(0).Selected = False
-            Assert.False(form.PreviewButton.Enabled Or form.ZoomButton.Enabled Or form.ExportSplitButton.Enabled)
+            Assert.False(form._newElementLinkButton.Enabled Or form._newFieldAndLinkButton.Enabled Or form.ExportSplitButton.Enabled)
             Assert.Empty(form.ObjectList.Items)
         End Using
     End Sub
@@ -86,7 +86,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub NewRecordIsInsertedChosenAndEdited()
         Using form As MainForm = Archive.TwoTables()
-            Archive.Answering(Archive.Typing("Dora"), Sub() form.ImportButton.PerformClick())
+            Archive.Answering(Archive.Typing("Dora"), Sub() form._newRecordButton.PerformClick())
             Assert.Equal("Dora", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 11"))
             Assert.Equal({"11", "Dora"}, {form.TableList.SelectedItems(0).Text, form.TableList.SelectedItems(0).SubItems(1).Text})
         End Using
@@ -96,7 +96,7 @@ Public Class MainWindowTests
     Public Sub EditRecordAsksForEachFieldAndWritesTheRow()
         Using form As MainForm = Archive.TwoTables()
             form.TableList.Items.Cast(Of ListViewItem)().First(Function(item) item.Text = "10").Selected = True
-            Archive.Answering(Archive.Typing("Anna"), Sub() form.HelpButton.PerformClick())
+            Archive.Answering(Archive.Typing("Anna"), Sub() form._editRecordButton.PerformClick())
             Assert.Equal("Anna", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 10"))
             Assert.Equal("b", Archive.Query("SELECT name FROM [" & Archive.First & "] WHERE id = 2"))
             Assert.Equal("Anna", form.TableList.SelectedItems(0).SubItems(1).Text)
@@ -109,7 +109,7 @@ Public Class MainWindowTests
             form.TableList.Items(0).Selected = True
             form.FilterCombo.SelectedIndex = 0
             form.ObjectList.Items.Cast(Of ListViewItem)().First(Function(item) item.Text = "8").Selected = True
-            Archive.Answering(Archive.Typing("Eight"), Sub() form.CloseButton.PerformClick())
+            Archive.Answering(Archive.Typing("Eight"), Sub() form._editElementRecordButton.PerformClick())
             Assert.Equal("Eight", Archive.Query("SELECT title FROM [" & Archive.Second & "] WHERE id = 8"))
             Assert.Equal("Seven", Archive.Query("SELECT title FROM [" & Archive.Second & "] WHERE id = 7"))
         End Using
@@ -119,16 +119,16 @@ Public Class MainWindowTests
     <Fact>
     Public Sub TableJobsChangeTheArchiveBeforeTheHiddenReload()
         Using form As MainForm = Archive.TwoTables()
-            Archive.Answering(AddressOf Archive.Cancel, Sub() form.DeleteButton.PerformClick())
-            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`3"), Sub() form.DeleteButton.PerformClick()))
+            Archive.Answering(AddressOf Archive.Cancel, Sub() form._newTableButton.PerformClick())
+            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`3"), Sub() form._newTableButton.PerformClick()))
             Assert.Equal("1", Archive.Query("SELECT count(*) FROM sqlite_master WHERE name = 'K^^`3'"))
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("born"), Sub() form.EditButton.PerformClick()))
             Assert.Equal("0", Archive.Query("SELECT count(born) FROM [" & Archive.First & "]"))
-            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`4"), Sub() form.NextButton.PerformClick()))
+            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Archive.Typing("K^^`4"), Sub() form._renameTableButton.PerformClick()))
             Assert.Equal("3", Archive.Query("SELECT count(*) FROM [K^^`4]"))
         End Using
         Using form As MainForm = Archive.TwoTables()
-            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(AddressOf Archive.Accept, Sub() form.CopyButton.PerformClick()))
+            Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(AddressOf Archive.Accept, Sub() form._deleteTableButton.PerformClick()))
             Assert.Equal("0", Archive.Query("SELECT count(*) FROM sqlite_master WHERE name = '" & Archive.First & "'"))
         End Using
     End Sub
@@ -141,13 +141,13 @@ Public Class MainWindowTests
             Archive.Answering(Sub(dialog)
                                   offered = dialog.Text & ": " & String.Join(",", dialog.Controls.OfType(Of ListBox)().First().Items.Cast(Of String)())
                                   dialog.Close()
-                              End Sub, Sub() form.RefreshButton.PerformClick())
+                              End Sub, Sub() form._newTableLinkButton.PerformClick())
             Assert.Equal("Link table: " & Archive.Second, offered)
             Assert.False(AppState._isBusy)
             Assert.Throws(Of SQLiteException)(Sub() Archive.Answering(Sub(dialog)
                                                                           dialog.Controls.OfType(Of ListBox)().First().SelectedIndex = 0
                                                                           Archive.Accept(dialog)
-                                                                      End Sub, Sub() form.ExportButton.PerformClick()))
+                                                                      End Sub, Sub() form._deleteTableLinkButton.PerformClick()))
         End Using
     End Sub
 
@@ -158,7 +158,7 @@ Public Class MainWindowTests
             form.TableList.Items(0).Selected = True
             form.FilterCombo.SelectedIndex = 0
             form.ObjectList.Items(0).Selected = True
-            For Each button As ToolStripButton In {form.PrintButton, form.PreviewButton, form.SettingsButton, form.ZoomButton}
+            For Each button As ToolStripButton In {form._deleteRecordButton, form._newElementLinkButton, form._deleteElementLinkButton, form._newFieldAndLinkButton}
                 Dim refusal As Exception = Record.Exception(Sub() Archive.Answering(AddressOf Archive.Accept, Sub() button.PerformClick()))
                 Assert.Same(GetType(SQLiteConnection).Assembly, refusal.TargetSite.DeclaringType.Assembly)
             Next

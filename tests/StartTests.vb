@@ -8,7 +8,7 @@ Public Class StartTests
             Assert.Equal({"English", "Spanish", "Italian"}, form._optionsMenuItem.DropDownItems.Cast(Of ToolStripItem)().Select(Function(item) item.Text))
             Assert.Same(form.ToolStripHost.TopToolStripPanel, form.ContextToolbar.Parent)
             Assert.Same(form.ToolStripHost.TopToolStripPanel, form.StatusToolbar.Parent)
-            Assert.True(form.DeleteButton.Enabled)
+            Assert.True(form._newTableButton.Enabled)
             Assert.False(form.EditButton.Enabled)
             For Each list As ListView In {form.ResultList, form.TableList, form.ObjectList}
                 Assert.True(list.Visible)
